@@ -1,0 +1,2 @@
+<%@ Control Language="vb" AutoEventWireup="true" CodeBehind="CreateShiJuanWindow.ascx.vb"
+    Inherits="Control_CreateShiJuanWindow" %>

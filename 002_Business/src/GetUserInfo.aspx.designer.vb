@@ -1,0 +1,11 @@
+Partial Public Class user_GetUserInfo
+
+    '''<summary>
+    '''form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+End Class

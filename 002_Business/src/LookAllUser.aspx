@@ -1,0 +1,87 @@
+<%@ Page Language="VB" MasterPageFile="~/MasterPage.master"  AutoEventWireup="true"
+    CodeFile="LookAllUser.aspx.vb" Inherits="admin_LookAllUser" title="维护用户" Theme="Glass"%>
+<%@ MasterType VirtualPath="~/MasterPage.master" %>
+<asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" Runat="Server">
+        <asp:ScriptManager ID="ScriptManager1" runat="server">
+        <Services>
+        <asp:ServiceReference path="~/WebService.asmx"/>
+        </Services>
+        </asp:ScriptManager>
+<br />
+<br />
+<br />
+<dx:ASPxGridView ID="ASPxGridView1" runat="server" Width="80%" 
+        ClientInstanceName="grid1" AutoGenerateColumns="False" 
+        DataSourceID="ObjectDataSource1">
+        <Columns>
+            <dx:GridViewDataTextColumn  ReadOnly="True" VisibleIndex="0" FieldName="UserName" Caption="用户名">
+            <DataItemTemplate>
+               <a href="javascript:void(0)" onclick="OnShowUserInfo(this,'<%#HttpUtility.HtmlEncode(Convert.ToString(Eval("UserName")).Replace("\", "\\").Replace("'", "\'").Replace(vbCr, "\r").Replace(vbLf, "\n"))%>')" title="查看用户其它信息"><%#HttpUtility.HtmlEncode(Convert.ToString(Eval("UserName")))%></a>
+            
+</DataItemTemplate>
+            </dx:GridViewDataTextColumn>
+            <dx:GridViewDataCheckColumn ReadOnly="True" VisibleIndex="1" FieldName="IsOnline" Caption="在线">
+            </dx:GridViewDataCheckColumn>
+            <dx:GridViewDataCheckColumn ReadOnly="True" VisibleIndex="2" 
+                FieldName="IsLockedOut" Caption="锁定">
+                <DataItemTemplate>
+
+<%#Convert.ToString(GetUnLockLink(Eval("IsLockedOut"),Eval("UserName").ToString()))%>
+
+</DataItemTemplate>
+            </dx:GridViewDataCheckColumn>
+            <dx:GridViewDataTextColumn ReadOnly="True" VisibleIndex="3" 
+                FieldName="PasswordQuestion" Caption="密码问题" Visible="False">
+            </dx:GridViewDataTextColumn>
+            <dx:GridViewDataTextColumn VisibleIndex="3" FieldName="Email" Caption="邮箱">
+            <DataItemTemplate>
+       <a href="mailto:<%#HttpUtility.HtmlEncode(Convert.ToString(Eval("Email")))%>" title="发邮件"><%#HttpUtility.HtmlEncode(Convert.ToString(Eval("Email")))%></a> 
+    </DataItemTemplate>
+            </dx:GridViewDataTextColumn>
+            <dx:GridViewDataDateColumn ReadOnly="True" VisibleIndex="4" 
+                FieldName="CreationDate" Caption="创建日期">
+            </dx:GridViewDataDateColumn>
+            <dx:GridViewDataDateColumn ReadOnly="True" VisibleIndex="5" 
+                FieldName="LastPasswordChangedDate" Caption="上次密码修改日期">
+            </dx:GridViewDataDateColumn>
+            <dx:GridViewDataDateColumn ReadOnly="True" VisibleIndex="6" 
+                FieldName="LastLockoutDate" Caption="最后锁定日期">
+            </dx:GridViewDataDateColumn>
+            <dx:GridViewDataDateColumn VisibleIndex="7" FieldName="LastLoginDate" 
+                Caption="上次登录日期">
+            </dx:GridViewDataDateColumn>
+            <dx:GridViewDataDateColumn VisibleIndex="8" FieldName="LastActivityDate" 
+                Caption="上次活动日期">
+            </dx:GridViewDataDateColumn>
+            <dx:GridViewDataTextColumn VisibleIndex="9" Caption="删除">
+            <DataItemTemplate>
+    <%#Convert.ToString(GetDeleteUserLink(Eval("UserName").ToString()))%>
+</DataItemTemplate>
+            </dx:GridViewDataTextColumn>
+        </Columns>
+        <SettingsPager PageSize="20">
+            <Summary Text="页 {0} 总 {1} ({2} 项)" />
+        </SettingsPager>
+    </dx:ASPxGridView> <asp:ObjectDataSource ID="ObjectDataSource1" runat="server" 
+        SelectMethod="GetAllUsers" TypeName="Business.UserInfoClass">
+    </asp:ObjectDataSource> <!--为在查看试题中，查看试题作者信息，并可能向其发消息，加入两个功能控件--><ASP:control_ShowUserInfo id="ShowUserInfo1" runat="server" >
+</ASP:control_ShowUserInfo> <BR /><BR />
+<br />
+<br />
+<br />
+<br />
+<br />
+<br />
+<br />
+<br />
+<br />
+<br />
+<br />
+<br />    <br />
+    <br />
+    <br />
+    <br />
+    <br />
+    <br />
+<br />
+</asp:Content>
