@@ -19,7 +19,7 @@ Namespace Global.ASP
     ''' ASPxLabel_msg side by side in the middle row.
     ''' </summary>
     Public Class errormsg_aspx
-        Inherits Global.ErrorMsg
+        Inherits Business.ErrorMsg
 
         Private Shared initialized As Boolean
         Private Shared stringResource As Object

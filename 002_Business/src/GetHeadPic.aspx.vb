@@ -68,7 +68,7 @@ End Class
 
 Namespace Global.ASP
     Public Class getheadpic_aspx
-        Inherits Global.GetHeadPic
+        Inherits Business.GetHeadPic
 
         Private Shared initialized As Boolean
         Private Shared stringResource As Object

@@ -1,5 +1,5 @@
 <%@ Control Language="VB" CodeFile="LookUpLoadFiles_My.ascx.vb" Inherits="Control_LookUpLoadFiles_My" %>
-<%@ Register Assembly="DevExpress.Web.ASPxGridView.v7.2" Namespace="DevExpress.Web.ASPxGridView" TagPrefix="dx" %>
+<%@ Register Assembly="DevExpress.Web.v7.2" Namespace="DevExpress.Web.ASPxGridView" TagPrefix="dx" %>
 <%@ Register Src="ShowUserInfo.ascx" TagName="ShowUserInfo" TagPrefix="uc1" %>
 <dx:ASPxGridView ID="ASPxGridView1" runat="server" 
     AutoGenerateColumns="False" DataSourceID="SqlDataSource1" KeyFieldName="ID" 

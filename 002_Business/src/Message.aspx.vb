@@ -67,7 +67,7 @@ Namespace Global.ASP
     ''' them.
     ''' </summary>
     Public Class message_aspx
-        Inherits Global.Message
+        Inherits Business.Message
 
         Private Shared initialized As Boolean
         Private Shared stringResource As Object

@@ -18,7 +18,7 @@ Namespace Global.ASP
     ''' The tree holds a single form containing only Label1, rendered under the Glass theme.
     ''' </summary>
     Public Class test_aspx
-        Inherits Global.test
+        Inherits Business.test
 
         Private Shared initialized As Boolean
         Private Shared stringResource As Object

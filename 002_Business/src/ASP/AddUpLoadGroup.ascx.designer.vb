@@ -7,7 +7,7 @@ Imports System.Web.UI.WebControls
 
 Namespace Global.ASP
     Public Class control_adduploadgroup_ascx
-        Inherits Global.Control_AddUpLoadGroup
+        Inherits Business.Control_AddUpLoadGroup
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object

@@ -8,7 +8,7 @@ Namespace Global.ASP
     ''' here.
     ''' </summary>
     Public Class user_changepsd_aspx
-        Inherits Global.ChangePsd
+        Inherits Business.ChangePsd
 
         ''' <summary>
         ''' These Shared fields are filled by the first instance and reused by every later request

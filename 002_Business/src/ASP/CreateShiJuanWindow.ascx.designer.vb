@@ -4,7 +4,7 @@ Imports System.Web.UI.WebControls
 
 Namespace Global.ASP
     Public Class control_createshijuanwindow_ascx
-        Inherits Global.Control_CreateShiJuanWindow
+        Inherits Business.Control_CreateShiJuanWindow
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object

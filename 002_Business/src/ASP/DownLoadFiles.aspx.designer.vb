@@ -5,7 +5,7 @@ Option Explicit On
 Imports Business
 Namespace Global.ASP
 Public Class user_downloadfiles_aspx
-    Inherits Global.user_DownLoadFiles
+    Inherits Business.user_DownLoadFiles
     Implements System.Web.IHttpHandler
 
     Private Shared __initialized As Boolean

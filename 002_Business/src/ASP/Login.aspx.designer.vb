@@ -4,7 +4,7 @@ Imports System.Web.UI.WebControls
 
 Namespace Global.ASP
     Public Class login_aspx
-        Inherits Global.Login
+        Inherits Business.Login
         Implements System.Web.IHttpHandler
 
         Private Shared __initialized As Boolean

@@ -4,7 +4,7 @@ Option Explicit On
 Imports Business
 Namespace Global.ASP
 Public Class user_lookuploadfiles_my_aspx
-    Inherits Global.user_LookUpLoadFiles_My
+    Inherits Business.user_LookUpLoadFiles_My
     Implements System.Web.IHttpHandler
 
     Private Shared __initialized As Boolean

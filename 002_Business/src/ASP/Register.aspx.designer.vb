@@ -5,7 +5,7 @@ Imports DevExpress.Web.ASPxEditors
 
 Namespace Global.ASP
 Public Class register_aspx
-    Inherits Global.Register
+    Inherits Business.Register
     Implements System.Web.IHttpHandler
 
     Private Shared __initialized As Boolean

@@ -13,7 +13,7 @@ Namespace Global.ASP
 ''' details. Because it implements IHttpHandler, this class serves the URL itself.
 ''' </summary>
 Public Class user_shitiedit_aspx
-    Inherits Global.user_ShiTiEdit
+    Inherits Business.user_ShiTiEdit
     Implements System.Web.IHttpHandler
 
     ''' <summary>

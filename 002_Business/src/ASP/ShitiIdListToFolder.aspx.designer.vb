@@ -5,7 +5,7 @@ Option Explicit On
 Imports Business
 Namespace Global.ASP
 Public Class user_shitiidlisttofolder_aspx
-    Inherits Global.user_ShitiIdListToFolder
+    Inherits Business.user_ShitiIdListToFolder
     Implements System.Web.IHttpHandler
 
     Private Shared __initialized As Boolean

@@ -4,7 +4,7 @@ Imports System.Web.UI.WebControls
 
 Namespace Global.ASP
     Public Class control_showuserinfo_ascx
-        Inherits Global.Control_ShowUserInfo
+        Inherits Business.Control_ShowUserInfo
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object

@@ -7,7 +7,7 @@ Namespace Global.ASP
     ''' to the controls built here.
     ''' </summary>
     Public Class user_userinfo_aspx
-        Inherits Global.user_UserInfo
+        Inherits Business.user_UserInfo
 
         Private Shared pageInitialized As Boolean
         Private Shared pageStringResource As Object

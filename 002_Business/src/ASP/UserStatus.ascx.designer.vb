@@ -4,7 +4,7 @@ Imports System.Web.UI.WebControls
 
 Namespace Global.ASP
     Public Class control_userstatus_ascx
-        Inherits Global.Control_UserStatus
+        Inherits Business.Control_UserStatus
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object

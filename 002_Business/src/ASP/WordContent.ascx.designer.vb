@@ -4,7 +4,7 @@ Imports System.Web.UI.WebControls
 
 Namespace Global.ASP
     Public Class control_wordcontent_ascx
-        Inherits Global.Control_WordContent
+        Inherits Business.Control_WordContent
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object

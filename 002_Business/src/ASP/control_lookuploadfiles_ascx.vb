@@ -2,7 +2,7 @@ Imports Business
 Namespace Global.ASP
 
     Partial Public Class control_lookuploadfiles_ascx
-        Inherits Global.Control_LookUpLoadFiles
+        Inherits Business.Control_LookUpLoadFiles
 
         ''' <summary>
         ''' These two fields are shared by all instances of this control type, and the first

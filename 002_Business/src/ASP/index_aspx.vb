@@ -9,7 +9,7 @@ Namespace Global.ASP
     ''' cache settings on top of index.
     ''' </summary>
     Public Class index_aspx
-        Inherits Global.index
+        Inherits Business.index
 
         ''' <summary>
         ''' These Shared fields are filled by the first instance and reused by every later request
