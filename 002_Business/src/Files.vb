@@ -65,7 +65,7 @@ Public Module Files
             Dim cmd As New SqlCommand(strSql, connection)
             cmd.Parameters.Add("@ID", SqlDbType.NVarChar)
             cmd.Parameters("@ID").Value = If(strID, String.Empty)
-            GetFileName = cmd.ExecuteScalar().ToString()
+            GetFileName = Convert.ToString(cmd.ExecuteScalar())
         Catch ex As Exception
             Throw ex
         Finally

@@ -31,7 +31,7 @@ Partial Public Class user_GetDoc
             Dim sqlCmd As New SqlCommand("Select " & strFile & " from shiti where ID=" + id.ToString(), sqlConn)
             sqlConn.Open()
             Dim dataReader As SqlDataReader = sqlCmd.ExecuteReader()
-            If dataReader.Read() Then
+            If dataReader.Read() AndAlso Not dataReader.IsDBNull(0) Then
                 '读取BLOB数据
                 Dim dataBits() As Byte = CType(dataReader.GetValue(0), Byte())
                 Response.BinaryWrite(dataBits)

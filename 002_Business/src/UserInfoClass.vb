@@ -176,7 +176,7 @@ Public Module UserInfoClass
             cmd.Parameters.Add("@index", SqlDbType.NVarChar)
             cmd.Parameters("@index").Value = index.Trim()
             Dim dr As SqlDataReader = cmd.ExecuteReader()
-            If dr.Read() Then
+            If dr.Read() AndAlso Not dr.IsDBNull(0) Then
                 GetUserImage = CType(dr.GetValue(0), Byte())
             End If
             dr.Close()
