@@ -191,7 +191,7 @@ Namespace Global.ASP
             ' The type and method are resolved by name through reflection at run time. Renaming
             ' ShiTiClass or GetTiXingAndSumCount compiles fine but fails when the list binds.
             ctrl.SelectMethod = "GetTiXingAndSumCount"
-            ctrl.TypeName = "ShiTiClass"
+            ctrl.TypeName = "Business.ShiTiClass"
             __BuildControl__control13(ctrl.SelectParameters)
             Return ctrl
         End Function
