@@ -1,4 +1,4 @@
-Partial Class Login
+Partial Public Class Login
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

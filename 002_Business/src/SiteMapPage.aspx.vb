@@ -1,6 +1,6 @@
 Imports System.Web.SessionState
 
-Partial Class SiteMapPage
+Partial Public Class SiteMapPage
     Inherits System.Web.UI.Page
     Implements IRequiresSessionState
 

@@ -3,7 +3,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls.WebParts
 Imports DevExpress.Web.ASPxMenu
 
-Partial Class index
+Partial Public Class index
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

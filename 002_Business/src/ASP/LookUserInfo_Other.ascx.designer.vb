@@ -210,7 +210,7 @@ Public Class control_lookuserinfo_other_ascx
         pattern.ErrorText = "请选择性别！"
     End Sub
 
-    Private Sub BuildSexValidationSettings(ByVal settings As ValidationSettings)
+    Private Sub BuildSexValidationSettings(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
         settings.CausesValidation = True
         BuildSexRequiredField(settings.RequiredField)
     End Sub
@@ -264,7 +264,7 @@ Public Class control_lookuserinfo_other_ascx
         pattern.ErrorText = "*"
     End Sub
 
-    Private Sub BuildPhoneValidationSettings(ByVal settings As ValidationSettings)
+    Private Sub BuildPhoneValidationSettings(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
         settings.ErrorDisplayMode = ErrorDisplayMode.Text
         BuildPhoneRegularExpression(settings.RegularExpression)
     End Sub
@@ -287,7 +287,7 @@ Public Class control_lookuserinfo_other_ascx
         pattern.ValidationExpression = "http(s)?://([\w-]+\.)+[\w-]+(/[\w- ./?%&=]*)?"
     End Sub
 
-    Private Sub BuildHomepageValidationSettings(ByVal settings As ValidationSettings)
+    Private Sub BuildHomepageValidationSettings(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
         BuildHomepageRegularExpression(settings.RegularExpression)
     End Sub
 
@@ -309,7 +309,7 @@ Public Class control_lookuserinfo_other_ascx
         pattern.ValidationExpression = "^[1-9]*[1-9][0-9]*$"
     End Sub
 
-    Private Sub BuildQQValidationSettings(ByVal settings As ValidationSettings)
+    Private Sub BuildQQValidationSettings(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
         BuildQQRegularExpression(settings.RegularExpression)
     End Sub
 

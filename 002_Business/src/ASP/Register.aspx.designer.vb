@@ -288,7 +288,7 @@ Public Class register_aspx
         __ctrl.ValidationExpression = "^[\u4e00-\u9fa5](\s*[\u4e00-\u9fa5])*$"
     End Sub
 
-    Private Sub __BuildControlUserNameValidation(ByVal __ctrl As ValidationSettings)
+    Private Sub __BuildControlUserNameValidation(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
         __ctrl.SetFocusOnError = True
         __BuildControlUserNameRequired(__ctrl.RequiredField)
         __BuildControlUserNameExpression(__ctrl.RegularExpression)
@@ -335,7 +335,7 @@ Public Class register_aspx
         __ctrl.IsRequired = True
     End Sub
 
-    Private Sub __BuildControlPasswordValidation(ByVal __ctrl As ValidationSettings)
+    Private Sub __BuildControlPasswordValidation(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
         __ctrl.SetFocusOnError = True
         __BuildControlPasswordRequired(__ctrl.RequiredField)
     End Sub
@@ -380,7 +380,7 @@ Public Class register_aspx
         __ctrl.IsRequired = True
     End Sub
 
-    Private Sub __BuildControlConfirmValidation(ByVal __ctrl As ValidationSettings)
+    Private Sub __BuildControlConfirmValidation(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
         __ctrl.SetFocusOnError = True
         __BuildControlConfirmRequired(__ctrl.RequiredField)
     End Sub
@@ -437,7 +437,7 @@ Public Class register_aspx
         __ctrl.IsRequired = True
     End Sub
 
-    Private Sub __BuildControlQuestionValidation(ByVal __ctrl As ValidationSettings)
+    Private Sub __BuildControlQuestionValidation(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
         __ctrl.SetFocusOnError = True
         __BuildControlQuestionRequired(__ctrl.RequiredField)
     End Sub
@@ -589,7 +589,7 @@ Public Class register_aspx
         __ctrl.IsRequired = True
     End Sub
 
-    Private Sub __BuildControlAnswerValidation(ByVal __ctrl As ValidationSettings)
+    Private Sub __BuildControlAnswerValidation(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
         __ctrl.SetFocusOnError = True
         __BuildControlAnswerRequired(__ctrl.RequiredField)
     End Sub
@@ -633,7 +633,7 @@ Public Class register_aspx
         __ctrl.ValidationExpression = "\w+([-+.']\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*"
     End Sub
 
-    Private Sub __BuildControlEmailValidation(ByVal __ctrl As ValidationSettings)
+    Private Sub __BuildControlEmailValidation(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
         __ctrl.SetFocusOnError = True
         __BuildControlEmailRequired(__ctrl.RequiredField)
         __BuildControlEmailExpression(__ctrl.RegularExpression)

@@ -38,7 +38,7 @@ Namespace Global.ASP
             pattern.ErrorText = ""
         End Sub
 
-        Private Sub BuildFanwei1Validation(ByVal settings As ValidationSettings)
+        Private Sub BuildFanwei1Validation(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
             BuildFanwei1RequiredField(settings.RequiredField)
             BuildFanwei1RegularExpression(settings.RegularExpression)
         End Sub
@@ -86,7 +86,7 @@ Namespace Global.ASP
             pattern.IsRequired = True
         End Sub
 
-        Private Sub BuildFanwei2Validation(ByVal settings As ValidationSettings)
+        Private Sub BuildFanwei2Validation(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
             BuildFanwei2RequiredField(settings.RequiredField)
         End Sub
 
@@ -132,7 +132,7 @@ Namespace Global.ASP
             pattern.IsRequired = True
         End Sub
 
-        Private Sub BuildFanwei3Validation(ByVal settings As ValidationSettings)
+        Private Sub BuildFanwei3Validation(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
             BuildFanwei3RequiredField(settings.RequiredField)
         End Sub
 
@@ -178,7 +178,7 @@ Namespace Global.ASP
             pattern.IsRequired = True
         End Sub
 
-        Private Sub BuildFanwei4Validation(ByVal settings As ValidationSettings)
+        Private Sub BuildFanwei4Validation(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
             BuildFanwei4RequiredField(settings.RequiredField)
         End Sub
 
@@ -312,7 +312,7 @@ Namespace Global.ASP
             pattern.IsRequired = True
         End Sub
 
-        Private Sub BuildTixingValidation(ByVal settings As ValidationSettings)
+        Private Sub BuildTixingValidation(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
             settings.ErrorTextPosition = ErrorTextPosition.Top
             BuildTixingRequiredField(settings.RequiredField)
         End Sub
@@ -460,7 +460,7 @@ Namespace Global.ASP
             pattern.ValidationExpression = "^[1-9]\d*$"
         End Sub
 
-        Private Sub BuildNanduValidation(ByVal settings As ValidationSettings)
+        Private Sub BuildNanduValidation(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
             settings.CausesValidation = True
             settings.ErrorText = "请输入正整数！"
             settings.ValidationGroup = "nandu"

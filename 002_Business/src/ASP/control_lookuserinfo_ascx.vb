@@ -69,7 +69,7 @@ Namespace Global.ASP
             pattern.IsRequired = True
         End Sub
 
-        Private Sub BuildEmailValidation(ByVal settings As ValidationSettings)
+        Private Sub BuildEmailValidation(ByVal settings As DevExpress.Web.ASPxEditors.ValidationSettings)
             settings.EnableCustomValidation = True
             BuildEmailRegexPattern(settings.RegularExpression)
             BuildEmailRequiredPattern(settings.RequiredField)

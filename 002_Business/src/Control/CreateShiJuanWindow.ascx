@@ -1,2 +1,2 @@
 <%@ Control Language="vb" AutoEventWireup="true" CodeBehind="CreateShiJuanWindow.ascx.vb"
-    Inherits="Control_CreateShiJuanWindow" %>
+    Inherits="Business.Control_CreateShiJuanWindow" %>

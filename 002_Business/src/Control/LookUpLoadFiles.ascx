@@ -1,4 +1,4 @@
-<%@ Control Language="VB" AutoEventWireup="true" CodeFile="LookUpLoadFiles.ascx.vb" Inherits="Control_LookUpLoadFiles" %>
+<%@ Control Language="VB" AutoEventWireup="true" CodeBehind="LookUpLoadFiles.ascx.vb" Inherits="Business.Control_LookUpLoadFiles" %>
 <div style="width: 100%; padding-left:40px">
     <br />
 <dx:ASPxRoundPanel ID="ASPxRoundPanel1" runat="server" HeaderText="检索数据" 

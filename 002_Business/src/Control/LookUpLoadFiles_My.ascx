@@ -1,4 +1,4 @@
-<%@ Control Language="VB" CodeFile="LookUpLoadFiles_My.ascx.vb" Inherits="Control_LookUpLoadFiles_My" %>
+<%@ Control Language="VB" CodeBehind="LookUpLoadFiles_My.ascx.vb" Inherits="Business.Control_LookUpLoadFiles_My" %>
 <%@ Register Assembly="DevExpress.Web.v7.2" Namespace="DevExpress.Web.ASPxGridView" TagPrefix="dx" %>
 <%@ Register Src="ShowUserInfo.ascx" TagName="ShowUserInfo" TagPrefix="uc1" %>
 <dx:ASPxGridView ID="ASPxGridView1" runat="server" 

@@ -1,5 +1,5 @@
 <%@ Control Language="vb" AutoEventWireup="true" CodeBehind="LookUserInfo_Other.ascx.vb"
-    Inherits="Control_LookUserInfo_Other" %>
+    Inherits="Business.Control_LookUserInfo_Other" %>
 <dx:ASPxGridView ID="ASPxGridView1" runat="server" AutoGenerateColumns="False" 
     DataSourceID="SqlDataSource1" EnableTheming="False" Theme="">
     <Columns>

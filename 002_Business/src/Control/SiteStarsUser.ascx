@@ -1,5 +1,5 @@
 <%@ Control Language="vb" AutoEventWireup="true" CodeBehind="SiteStarsUser.ascx.vb"
-    Inherits="Control_SiteStarsUser" %>
+    Inherits="Business.Control_SiteStarsUser" %>
 <%@Import Namespace="System.Data" %>
     <h2 align="left"><img src="./img/png/16/star.png" border="0" />&nbsp;明星用户</h2>
     

@@ -1,5 +1,5 @@
 <%@ Page Language="VB" MasterPageFile="~/MasterPage.master"  AutoEventWireup="true"
-    CodeFile="LookAllUser.aspx.vb" Inherits="admin_LookAllUser" title="维护用户" Theme="Glass"%>
+    CodeBehind="LookAllUser.aspx.vb" Inherits="Business.admin_LookAllUser" title="维护用户" Theme="Glass"%>
 <%@ MasterType VirtualPath="~/MasterPage.master" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" Runat="Server">
         <asp:ScriptManager ID="ScriptManager1" runat="server">

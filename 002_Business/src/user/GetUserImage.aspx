@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="true" CodeFile="GetUserImage.aspx.vb" Inherits="user_GetUserImage" %>
+<%@ Page Language="VB" AutoEventWireup="true" CodeBehind="GetUserImage.aspx.vb" Inherits="Business.user_GetUserImage" %>
 <%@ OutputCache Duration="60" VaryByParam="id;name" %>
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 

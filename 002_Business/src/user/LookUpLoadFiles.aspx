@@ -1,4 +1,4 @@
-<%@ Page Language="VB" MasterPageFile="~/MasterPage.master" AutoEventWireup="true" CodeFile="LookUpLoadFiles.aspx.vb" Inherits="user_LookUpLoadFiles" Title="检索资源" Theme="Glass"%>
+<%@ Page Language="VB" MasterPageFile="~/MasterPage.master" AutoEventWireup="true" CodeBehind="LookUpLoadFiles.aspx.vb" Inherits="Business.user_LookUpLoadFiles" Title="检索资源" Theme="Glass"%>
 <%@ Register Src="~/Control/LookUpLoadFiles.ascx" TagName="LookUpLoadFiles" TagPrefix="uc1" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" Runat="Server">
     <asp:ScriptManager ID="ScriptManager1" runat="server"></asp:ScriptManager>

@@ -1,4 +1,4 @@
-<%@ Page Language="VB" MasterPageFile="~/MasterPage.master" AutoEventWireup="true" CodeFile="LookUserMsg.aspx.vb" Inherits="user_LookUserMsg" Title="查看纸条留言" Theme="Glass"%>
+<%@ Page Language="VB" MasterPageFile="~/MasterPage.master" AutoEventWireup="true" CodeBehind="LookUserMsg.aspx.vb" Inherits="Business.user_LookUserMsg" Title="查看纸条留言" Theme="Glass"%>
 <%@ Register Src="~/Control/ShowSendMsg.ascx" TagName="ShowSendMsg" TagPrefix="uc2" %>
 <%@ Register Src="~/Control/ShowUserInfo.ascx" TagName="ShowUserInfo" TagPrefix="uc1" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" Runat="Server">

@@ -1,0 +1,1 @@
+Marker file: index.aspx is the compiled class ASP.index_aspx in bin/Business.dll (see bin/*.compiled).

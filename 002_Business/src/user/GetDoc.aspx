@@ -1,0 +1,1 @@
+Marker file: user/GetDoc.aspx is the compiled class ASP.user_getdoc_aspx in bin/Business.dll (see bin/*.compiled).
