@@ -5,7 +5,9 @@
 set -e
 root=$(cd "$(dirname "$0")" && pwd)
 site=$root/002_Business/src
-run=$root/run
+run=${RUN_DIR:-$root/run}
+port=${SITE_PORT:-8080}
+fport=${FCGI_PORT:-9000}
 sqlsrv=$root/stubs/SqlServer
 export PATH=$root/stubs/vbnc:$PATH MONO_IOMAP=all
 
@@ -31,11 +33,21 @@ stop() {
 start() {
   stop
   build
+  serve
+}
+
+# Starts fastcgi and nginx on $SITE_PORT/$FCGI_PORT (run folder $RUN_DIR) on the built site, and
+# the SQL Server stand-in unless one already listens on 14330.
+serve() {
+  stop
   mkdir -p "$run/tmp"
-  (cd "$site" && exec dotnet "$sqlsrv/bin/Debug/net10.0/SqlServer.dll" --port 14330 \
-     --db App_Data/ShiTi.db --schema App_Data/ShiTi.sql) > "$run/sqlserver.log" 2>&1 &
-  echo $! > "$run/sqlserver.pid"
-  fastcgi-mono-server4 /applications=/:"$site/" /socket=tcp:127.0.0.1:9000 \
+  if ! (exec 3<>/dev/tcp/127.0.0.1/14330) 2>/dev/null; then
+    (cd "$site" && exec dotnet "$sqlsrv/bin/Debug/net10.0/SqlServer.dll" --port 14330 \
+       --db App_Data/ShiTi.db --schema App_Data/ShiTi.sql) > "$run/sqlserver.log" 2>&1 &
+    echo $! > "$run/sqlserver.pid"
+    for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/14330) 2>/dev/null && break; sleep 0.2; done
+  fi
+  fastcgi-mono-server4 /applications=/:"$site/" /socket=tcp:127.0.0.1:$fport \
     /logfile="$run/fastcgi.log" /loglevels=Standard > "$run/fastcgi.out" 2>&1 < /dev/null &
   echo $! > "$run/fastcgi.pid"
   cat > "$run/nginx.conf" <<EOF
@@ -54,22 +66,22 @@ http {
   uwsgi_temp_path $run/tmp/uwsgi;
   scgi_temp_path $run/tmp/scgi;
   server {
-    listen 127.0.0.1:8080;
+    listen 127.0.0.1:$port;
     rewrite ^/$ /index.aspx last;
     root $site;
     location / {
       include /etc/nginx/fastcgi_params;
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
       fastcgi_param PATH_INFO "";
-      fastcgi_pass 127.0.0.1:9000;
+      fastcgi_pass 127.0.0.1:$fport;
     }
   }
 }
 EOF
   nginx -p "$run" -c "$run/nginx.conf" -e "$run/nginx-error.log"
   for _ in $(seq 180); do
-    [ "$(curl -s -o /dev/null -w '%{http_code}' http://127.0.0.1:8080/test.aspx)" = 200 ] &&
-      { echo "site: http://127.0.0.1:8080/index.aspx (logs in run/)"; return 0; }
+    [ "$(curl -s -o /dev/null -w '%{http_code}' http://127.0.0.1:$port/test.aspx)" = 200 ] &&
+      { echo "site: http://127.0.0.1:$port/index.aspx (logs in run/)"; return 0; }
     sleep 1
   done
   echo "site did not answer; see run/*.log" >&2; tail -n 20 "$run"/*.log "$run/fastcgi.out" >&2; return 1
@@ -77,6 +89,7 @@ EOF
 
 case "$1" in
   start) start ;;
+  serve) serve ;;
   stop) stop ;;
   test)
     start || { stop; exit 1; }

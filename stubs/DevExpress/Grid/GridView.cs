@@ -279,6 +279,27 @@ namespace DevExpress.Web.ASPxGridView
             }
         }
 
+        // Like the original, what code sets once on the first request (column visibility and
+        // captions, shown headers and filter row) keeps across postbacks.
+        protected override object SaveViewState()
+        {
+            return new object[] { base.SaveViewState(), Columns.Select(c => (object)new Pair(c.Visible, c.Caption)).ToArray(), Settings.ShowColumnHeaders, Settings.ShowFilterRow };
+        }
+
+        protected override void LoadViewState(object savedState)
+        {
+            var a = (object[])savedState;
+            base.LoadViewState(a[0]);
+            var cols = (object[])a[1];
+            for (int i = 0; i < cols.Length && i < Columns.Count; i++)
+            {
+                Columns[i].Visible = (bool)((Pair)cols[i]).First;
+                Columns[i].Caption = (string)((Pair)cols[i]).Second;
+            }
+            Settings.ShowColumnHeaders = (bool)a[2];
+            Settings.ShowFilterRow = (bool)a[3];
+        }
+
         protected override void AddAttributesToRender(HtmlTextWriter writer)
         {
             base.AddAttributesToRender(writer);
