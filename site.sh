@@ -93,7 +93,7 @@ case "$1" in
   stop) stop ;;
   test)
     start || { stop; exit 1; }
-    rc=0; dotnet test "$root/tests/Business.Tests" || rc=$?
+    rc=0; SITE_URL=http://127.0.0.1:$port/ dotnet test "$root/tests/Business.Tests" || rc=$?
     stop; exit $rc ;;
   *) echo "usage: $0 start|stop|test" >&2; exit 2 ;;
 esac

@@ -36,7 +36,7 @@ Public Class Browser
     End Function
 
     ' The page's form fields (hidden fields and inputs with a value), overlaid with the given ones.
-    Public Function FormFields(overrides As IDictionary(Of String, String)) As Dictionary(Of String, String)
+    Public Function FormFields([overrides] As IDictionary(Of String, String)) As Dictionary(Of String, String)
         Dim fields As New Dictionary(Of String, String)
         For Each m As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
             Dim name = Attr(m.Value, "name")
@@ -45,8 +45,8 @@ Public Class Browser
             If (type = "checkbox" OrElse type = "radio") AndAlso Not Regex.IsMatch(m.Value, "\bchecked\b", RegexOptions.IgnoreCase) Then Continue For
             fields(name) = WebUtility.HtmlDecode(If(Attr(m.Value, "value"), ""))
         Next
-        If overrides IsNot Nothing Then
-            For Each kv In overrides
+        If [overrides] IsNot Nothing Then
+            For Each kv In [overrides]
                 fields(kv.Key) = kv.Value
             Next
         End If

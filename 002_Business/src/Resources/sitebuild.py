@@ -47,7 +47,7 @@ def make_res(strings, out):
 
 
 def make_compiled(src, bindir):
-    found = {'/Global.asax': ('8', 'ASP.global_asax')}
+    found = {'/Global.asax': ('8', 'ASP.global_asax'), '/App_Themes/Glass': ('3', 'ASP.Glass')}
     for path in glob.glob(os.path.join(src, '**', '*.vb'), recursive=True):
         rel = os.path.relpath(path, src).split(os.sep)
         if rel[0] in ('obj', 'bin'):
