@@ -1,0 +1,1 @@
+<%@ WebService Language="VB" CodeBehind="WebService.asmx.vb" Class="Business.WebService" %>
