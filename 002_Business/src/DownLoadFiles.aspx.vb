@@ -41,14 +41,14 @@ Public Class user_DownLoadFiles
         Response.AddHeader("Content-Disposition", "attachment; filename=" & System.Web.HttpUtility.UrlEncode(fname.TrimEnd))
         Response.AddHeader("Content-Length", file.Length.ToString())
 
-        Response.ContentType = checktype(fname)
+        Response.ContentType = checktype(fname).Trim()
         Response.BinaryWrite(file)
         Response.End()
     End Sub
     Private Function checktype(ByVal filename As String) As String
         filename = filename.TrimEnd()
         Dim strtype As String = filename.Substring(filename.LastIndexOf("."))
-        strtype = strtype.Trim.ToLower()
+        strtype = strtype.Trim.ToLower() & " "
         Select Case strtype
 
             Case ".asf "
@@ -71,7 +71,7 @@ Public Class user_DownLoadFiles
 
             Case ".jpg "
                 Return "image/jpeg "
-            Case "jpeg "
+            Case ".jpeg "
                 Return "image/jpeg "
 
             Case ".wav "

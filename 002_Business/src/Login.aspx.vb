@@ -20,6 +20,8 @@ Partial Public Class Login
     End Property
 
     Protected Sub Page_Load(sender As Object, e As System.EventArgs)
+        ' The page is output-cached; a cached copy would skip the trial check below, so every request runs the page.
+        Response.Cache.AddValidationCallback(Sub(c As HttpContext, d As Object, ByRef status As HttpValidationStatus) status = HttpValidationStatus.IgnoreThisRequest, Nothing)
         'check reg
         Dim k As shiti.key = New shiti.key()
         ' An empty serial leaves bReg False, so the trial limits below apply.

@@ -3,7 +3,8 @@ Imports System.Collections.Specialized
 ''' <summary>
 ''' Mono's SQLite membership provider, reached through this class because its own
 ''' GetNumberOfUsersOnline casts SQLite's 64-bit count to Int32 and always fails; the online count
-''' is taken from the members' IsOnline instead. Everything else is the SQLite provider's.
+''' is taken from the members' IsOnline instead; and because it never checks minRequiredPasswordLength,
+''' CreateUser and ChangePassword refuse shorter passwords here. Everything else is the SQLite provider's.
 ''' </summary>
 Public Class OnlineMembershipProvider
     Inherits MembershipProvider
@@ -34,6 +35,7 @@ Public Class OnlineMembershipProvider
     End Property
 
     Public Overrides Function ChangePassword(ByVal username As String, ByVal oldPassword As String, ByVal newPassword As String) As Boolean
+        If newPassword Is Nothing OrElse newPassword.Length < MinRequiredPasswordLength Then Throw New ArgumentException("新密码最少为 " & MinRequiredPasswordLength & " 个字符！", "newPassword")
         Return inner.ChangePassword(username, oldPassword, newPassword)
     End Function
 
@@ -42,6 +44,7 @@ Public Class OnlineMembershipProvider
     End Function
 
     Public Overrides Function CreateUser(ByVal username As String, ByVal password As String, ByVal email As String, ByVal passwordQuestion As String, ByVal passwordAnswer As String, ByVal isApproved As Boolean, ByVal providerUserKey As Object, ByRef status As MembershipCreateStatus) As MembershipUser
+        If password Is Nothing OrElse password.Length < MinRequiredPasswordLength Then status = MembershipCreateStatus.InvalidPassword : Return Nothing
         Return inner.CreateUser(username, password, email, passwordQuestion, passwordAnswer, isApproved, providerUserKey, status)
     End Function
 

@@ -21,6 +21,8 @@ Partial Public Class Control_SiteLinks
                     Panel_EditLink.Visible = False
                 End If
             End If
+        Else
+            Repeater1.DataBind() ' the links popup posts back when it closes: show the grid's changes
         End If
     End Sub
 

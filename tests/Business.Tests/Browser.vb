@@ -101,6 +101,36 @@ Public Class Browser
         End Using
     End Function
 
+    ' Registers a new member (a UniqueName, password "secret123") through WebService.RegisterUser.
+    Public Function Register(prefix As String) As String
+        Dim name = UniqueName(prefix)
+        Dim json = Text.Json.JsonSerializer.Serialize(New With {.username = name, .psd = "secret123", .ask = "q", .answer = "a", .email = name & "@test.cn"})
+        Assert.Equal("true", CallService("RegisterUser", json).ToLowerInvariant())
+        Return name
+    End Function
+
+    ' Logs in through ~/Login.aspx, first marking every member offline (the trial copy refuses a
+    ' login while 3 or more are online).
+    Public Sub Login(name As String, Optional password As String = "secret123")
+        Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = '2000-01-01 00:00:00'")
+        GetPage("Login.aspx")
+        PostBack(New Dictionary(Of String, String) From {{"ctl00$ContentPlaceHolder1$Login1$UserName", name},
+            {"ctl00$ContentPlaceHolder1$Login1$Password", password}, {"ctl00$ContentPlaceHolder1$Login1$LoginButton", "登录"}})
+        Assert.False(Url.EndsWith("Login.aspx", StringComparison.OrdinalIgnoreCase), "login of " & name & " failed")
+    End Sub
+
+    ' Registers a new member and logs this browser in as it; gives back the name.
+    Public Function NewMember(prefix As String) As String
+        Dim name = Register(prefix)
+        Login(name)
+        Return name
+    End Function
+
+    ' Makes a member an administrator (role "admin" in aspnetdb.sqlite, as the README says).
+    Public Shared Sub MakeAdmin(name As String)
+        Sql("aspnetdb.sqlite", "INSERT OR IGNORE INTO UsersInRoles VALUES (@p0, 'admin', '/')", name)
+    End Sub
+
     Public Shared Function UniqueName(prefix As String) As String
         Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function

@@ -28,6 +28,8 @@ Public Class global_asax
 
     Public Overrides Function GetVaryByCustomString(ByVal context As System.Web.HttpContext, ByVal arg As String) As String
         If arg.ToLower() = "username" Then  '按用户缓存
+            ' Mono's output cache keys a POST without its form values: a postback is never answered from the cache.
+            If context.Request.HttpMethod = "POST" Then Return Guid.NewGuid().ToString()
             If Membership.GetUser Is Nothing Then
                 Return "None"
             Else

@@ -63,7 +63,7 @@ var dxCEdit = dxExtend(function (id, name, p, ev) {
         var e = { value: v, isValid: true, errorText: p.errText };
         if (p.req && s === '') { e.isValid = false; e.errorText = p.reqText || p.errText; }
         else if (p.re && s !== '' && !new RegExp('^(?:' + p.re + ')$').test(s)) { e.isValid = false; e.errorText = p.reText || p.errText; }
-        this.Raise('Validation', e);
+        if (e.isValid) this.Raise('Validation', e); // the handlers read e.value, which the required check leaves null
         this.errorText = e.errorText;
         this.SetIsValid(e.isValid);
         return e.isValid;

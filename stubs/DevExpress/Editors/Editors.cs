@@ -214,12 +214,17 @@ namespace DevExpress.Web.ASPxEditors
             get { return Value == null ? null : Items.FindByValue(Value); }
             set { Value = value == null ? null : value.Value; }
         }
-        // An index set before the items are bound is applied when they are.
+        // An index set before the items are bound (or listed in markup) is applied when they are.
         int pendingIndex = -1;
         public int SelectedIndex
         {
             get { var it = SelectedItem; return it == null ? -1 : it.Index; }
             set { pendingIndex = value >= Items.Count ? value : -1; Value = value >= 0 && value < Items.Count ? Items[value].Value : null; }
+        }
+        protected override void OnInit(EventArgs e)
+        {
+            base.OnInit(e);
+            if (pendingIndex >= 0 && pendingIndex < Items.Count) SelectedIndex = pendingIndex;
         }
         protected override bool LoadPostValue(string posted)
         {
