@@ -93,7 +93,15 @@ case "$1" in
   stop) stop ;;
   test)
     start || { stop; exit 1; }
-    rc=0; SITE_URL=http://127.0.0.1:$port/ dotnet test "$root/tests/Business.Tests" || rc=$?
-    stop; exit $rc ;;
+    rc=0; rm -f "$run/test.log"
+    for t in Business.Tests ShiTiBLL.Tests; do
+      SITE_URL=http://127.0.0.1:$port/ dotnet test "$root/tests/$t" 2>&1 | tee -a "$run/test.log"
+      [ "${PIPESTATUS[0]}" = 0 ] || rc=1
+    done
+    stop
+    # one closing line for both projects
+    grep -o 'Failed: *[0-9]*, Passed: *[0-9]*' "$run/test.log" | tr -dc '0-9,\n' |
+      awk -F, '{f+=$1; p+=$2} END {print p " passed, " f " failed"}'
+    rm -f "$run/test.log"; exit $rc ;;
   *) echo "usage: $0 start|stop|test" >&2; exit 2 ;;
 esac

@@ -141,7 +141,12 @@ Public Class OnlineMembershipProvider
     End Property
 
     Public Overrides Function ResetPassword(ByVal username As String, ByVal answer As String) As String
-        Return inner.ResetPassword(username, answer)
+        Try
+            Return inner.ResetPassword(username, answer)
+        Catch ex As InvalidOperationException When ex.Source = "Mono.Data.Sqlite"
+            ' A wrong answer: the SQLite provider's failure count never opens its connection and throws this instead.
+            Throw New MembershipPasswordException("问题答案错误！", ex)
+        End Try
     End Function
 
     Public Overrides Function UnlockUser(ByVal userName As String) As Boolean

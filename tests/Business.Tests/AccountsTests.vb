@@ -161,7 +161,7 @@ Public Class AccountsTests
         Dim name = b.Register("g")
         Step1(b, name)
         Dim html = NextStep(b, New Dictionary(Of String, String) From {{Cp & "Wizard1$ASPxTextBox_Answer", "wrong"}})
-        Assert.Contains("ASPxLabel_Step2ErrorMsg", html)
+        Assert.Contains("问题答案错误！", html)
         Assert.Contains(Cp & "Wizard1$ASPxTextBox_Answer", html)
         NextStep(b, New Dictionary(Of String, String) From {{Cp & "Wizard1$ASPxTextBox_Answer", "a"}})
         html = NextStep(b, New Dictionary(Of String, String) From {{Cp & "Wizard1$ASPxTextBox_Psd", "found789"}, {Cp & "Wizard1$ASPxTextBox_Psd2", "other789"}})

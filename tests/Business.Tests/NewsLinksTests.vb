@@ -50,7 +50,7 @@ Public Class NewsLinksTests
     Public Sub NewsComeFiveAPageWithThePager()
         Dim tag = Browser.UniqueName("np")
         For i = 1 To 6
-            Browser.Sql("ShiTi.db", "INSERT INTO SiteNews (NewsTitle, NewsContent, AddDate) VALUES (@p0, 'c', @p1)", tag & i, "2998-01-0" & i & " 00:00:00")
+            Browser.Sql("ShiTi.db", "INSERT INTO SiteNews (NewsTitle, NewsContent, AddDate) VALUES (@p0, 'c', @p1)", tag & i, "9999-01-0" & i & " 00:00:00")   ' newer than any other test's news
         Next
         Try
             Dim b = Admin()

@@ -3,11 +3,13 @@ Imports System.Text.RegularExpressions
 ' The site shell: home page (J1), master page (J2), site map page (J3).
 Public Class ShellTests
     ' One administrator, registered once for these tests and NewsLinksTests.
-    Public Shared ReadOnly AdminName As New Lazy(Of String)(Function()
-                                                                 Dim name = New Browser().Register("w2a")
-                                                                 Browser.MakeAdmin(name)
-                                                                 Return name
-                                                             End Function)
+    Public Shared ReadOnly AdminName As New Lazy(Of String)(AddressOf NewAdmin)
+
+    Private Shared Function NewAdmin() As String
+        Dim name = New Browser().Register("w2a")
+        Browser.MakeAdmin(name)
+        Return name
+    End Function
 
     Public Shared Function LoggedIn(name As String) As Browser
         Dim b As New Browser()

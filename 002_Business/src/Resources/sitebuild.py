@@ -61,13 +61,19 @@ def make_compiled(src, bindir):
                 m = re.search(r'AppRelativeVirtualPath\s*=\s*"~(/[^"]+)"', line)
                 if m and cls:
                     found[m.group(1)] = ('3', 'ASP.' + cls)
-    for old in glob.glob(os.path.join(bindir, '*.compiled')):
-        os.remove(old)
+    want = {}
     for vpath, (kind, typ) in sorted(found.items()):
-        with open(os.path.join(bindir, typ + '.compiled'), 'w', encoding='utf-8') as f:
-            f.write('<?xml version="1.0" encoding="utf-8"?>\n<preserve resultType="%s" '
-                    'virtualPath="%s" assembly="Business" type="%s" />\n' % (kind, vpath, typ))
-
+        want[typ + '.compiled'] = ('<?xml version="1.0" encoding="utf-8"?>\n<preserve resultType="%s" '
+                                   'virtualPath="%s" assembly="Business" type="%s" />\n' % (kind, vpath, typ))
+    # Only stale files go and only changed ones are written: a running site reads them.
+    for old in glob.glob(os.path.join(bindir, '*.compiled')):
+        if os.path.basename(old) not in want:
+            os.remove(old)
+    for name, text in want.items():
+        path = os.path.join(bindir, name)
+        if not os.path.exists(path) or open(path, encoding='utf-8').read() != text:
+            with open(path, 'w', encoding='utf-8') as f:
+                f.write(text)
 
 if __name__ == '__main__':
     {'res': make_res, 'compiled': make_compiled}[sys.argv[1]](sys.argv[2], sys.argv[3])
