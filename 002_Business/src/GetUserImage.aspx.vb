@@ -24,6 +24,7 @@ Partial Class user_GetUserImage
         Else
             Response.ContentType = "image/gif"
         End If
+        Response.Cache.SetNoServerCaching() ' Mono would cache an ended response; ASP.NET skips the cache after Response.End
         Response.End()
 
     End Sub

@@ -59,12 +59,11 @@ Partial Class Control_LookShiTiAll
             ASPxGridView1.Columns("范围4").Caption = ShiTiInfo.GetGroupName(Page, "范围4")
         End If
 
-        ' This runs on every load, so the column visibility set here replaces whatever a property
-        ' setter applied earlier in the request.
+        ' On a postback the grid keeps the columns that a mode (我的试题) set before.
         If _bIsManagerMode Then
             ASPxGridView1.Columns("删除").Visible = True
             ASPxGridView1.Columns("编辑").Visible = False
-        Else
+        ElseIf Not Page.IsPostBack Then
             ASPxGridView1.Columns("编辑").Visible = False
             ASPxGridView1.Columns("删除").Visible = False
         End If

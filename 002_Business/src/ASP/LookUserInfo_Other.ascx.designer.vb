@@ -706,6 +706,8 @@ Public Class control_lookuserinfo_other_ascx
         BuildDeleteParameters(dataSource.DeleteParameters)
         BuildUpdateParameters(dataSource.UpdateParameters)
         BuildInsertParameters(dataSource.InsertParameters)
+        ' Mono restores view state only into parameter collections that exist; Page_Load adds the select one.
+        dataSource.SelectParameters.Clear()
         dataSource.ConnectionString = Convert.ToString(ConnectionStringsExpressionBuilder.GetConnectionString("ShiTiConnectionString"), CultureInfo.CurrentCulture)
         Return dataSource
     End Function

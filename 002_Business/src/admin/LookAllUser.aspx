@@ -1,12 +1,23 @@
 <%@ Page Language="VB" MasterPageFile="~/MasterPage.master"  AutoEventWireup="true"
     CodeBehind="LookAllUser.aspx.vb" Inherits="Business.admin_LookAllUser" title="维护用户" Theme="Glass"%>
 <%@ MasterType VirtualPath="~/MasterPage.master" %>
+<%@ Register Src="~/Control/ShowUserInfo.ascx" TagName="ShowUserInfo" TagPrefix="uc1" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" Runat="Server">
         <asp:ScriptManager ID="ScriptManager1" runat="server">
         <Services>
         <asp:ServiceReference path="~/WebService.asmx"/>
         </Services>
         </asp:ScriptManager>
+<script type="text/javascript">
+function UnLockUser(name) {
+    if (!confirm('确定要解锁用户 ' + name + ' 吗？')) return;
+    Business.WebService.UnLockUser(name, function (ok) { alert(ok ? '解锁成功！' : '解锁失败！'); grid1.Refresh(); });
+}
+function DeleteUser(name) {
+    if (!confirm('确定要删除用户 ' + name + ' 及此用户的其它所有信息吗？')) return;
+    Business.WebService.DeleteUser(name, function (ok) { alert(ok ? '删除成功！' : '删除失败！'); grid1.Refresh(); });
+}
+</script>
 <br />
 <br />
 <br />
@@ -64,8 +75,8 @@
         </SettingsPager>
     </dx:ASPxGridView> <asp:ObjectDataSource ID="ObjectDataSource1" runat="server" 
         SelectMethod="GetAllUsers" TypeName="Business.UserInfoClass">
-    </asp:ObjectDataSource> <!--为在查看试题中，查看试题作者信息，并可能向其发消息，加入两个功能控件--><ASP:control_ShowUserInfo id="ShowUserInfo1" runat="server" >
-</ASP:control_ShowUserInfo> <BR /><BR />
+    </asp:ObjectDataSource> <!--为在查看试题中，查看试题作者信息，并可能向其发消息，加入两个功能控件--><uc1:ShowUserInfo id="ShowUserInfo1" runat="server" >
+</uc1:ShowUserInfo> <BR /><BR />
 <br />
 <br />
 <br />

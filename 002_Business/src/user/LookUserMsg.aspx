@@ -7,17 +7,17 @@
     <ItemTemplate>
 
             <b>发送者</b>:
-            <a href="javascript:void(0)" onclick="OnShowUserInfo( this,'<%# Eval("发送者") %>' )"><%# Eval("发送者") %></a>        
+            <a href="javascript:void(0)" onclick="OnShowUserInfo( this,'<%# HttpUtility.HtmlEncode(Convert.ToString(Eval("发送者")).Replace("\", "\\").Replace("'", "\'")) %>' )"><%# HttpUtility.HtmlEncode(Convert.ToString(Eval("发送者"))) %></a>        
             <br />
             <b>日期</b>:
             <asp:Label ID="日期Label" runat="server" Text='<%# Eval("日期") %>'></asp:Label><br />
             <b>消息</b>:
             <div style="width:100%; height:100%">
-            <%# Eval("消息") %>
+            <%# HttpUtility.HtmlEncode(Convert.ToString(Eval("消息"))) %>
             </div>
             <br />
             <div style="width: 100%; height: 22px; text-align: right">
-                <a href="javascript:void(0)" onclick="OnShowSendMsgWindow( this,'<%# Eval("消息") %>' )">回复</a>&nbsp;|&nbsp<asp:LinkButton ID="LinkButton1" runat="server" CommandArgument='<%# Eval("ID","{0}") %>' OnClientClick="javascript:return confirm('你确定要删除此消息吗？');" onclick="OnDeleteMsg">删除</asp:LinkButton></div>
+                <a href="javascript:void(0)" onclick="OnShowSendMsgWindow( this,'<%# HttpUtility.HtmlEncode(Convert.ToString(Eval("发送者")).Replace("\", "\\").Replace("'", "\'")) %>' )">回复</a>&nbsp;|&nbsp<asp:LinkButton ID="LinkButton1" runat="server" CommandArgument='<%# Eval("ID","{0}") %>' OnClientClick="javascript:return confirm('你确定要删除此消息吗？');" onclick="OnDeleteMsg">删除</asp:LinkButton></div>
         </ItemTemplate>
 <PagerSettings Position="Bottom">
                 <Summary Text="页 {0} 总 {1}"></Summary>

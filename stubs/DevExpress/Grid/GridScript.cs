@@ -40,7 +40,8 @@ var dxCGridView=dxExtend(function(id,name,p,ev){dxCControl.call(this,id,name,p,e
  DeleteRow:function(vi){aspxGVDeleteRow(this.id,vi);},
  UpdateEdit:function(){aspxGVUpdateEdit(this.id);},
  CancelEdit:function(){aspxGVCancelEdit(this.id);},
- GotoPage:function(i){aspxGVPost(this.id,'PAGE|'+i);}
+ GotoPage:function(i){aspxGVPost(this.id,'PAGE|'+i);},
+ Refresh:function(){aspxGVPost(this.id,'');}
 });
 ";
     }
