@@ -39,7 +39,7 @@ Public Class AccountsTests
     <Fact>
     Public Sub MemberLogsInAndOutThroughTheLoginStatus()
         Dim b As New Browser()
-        Dim name = b.NewMember("l")
+        b.NewMember("l")
         b.GetPage("RegisterPage.aspx")
         Assert.Contains("注销", b.Html)
         b.PostBack(Nothing, Regex.Match(b.Html, "__doPostBack\(&#39;(ctl00\$LoginStatus1\$\w+)&#39;").Groups(1).Value)
@@ -57,7 +57,7 @@ Public Class AccountsTests
         b.GetPage("Login.aspx")
         b.PostBack(New Dictionary(Of String, String) From {{Cp & "Login1$UserName", name}, {Cp & "Login1$Password", "wrong99"}, {Cp & "Login1$LoginButton", "登录"}})
         Assert.EndsWith("/Login.aspx", b.Url)
-        Assert.Contains("Login1_UserName", b.Html)
+        Assert.Contains("Your login attempt was not successful", b.Html)
     End Sub
 
     <Fact>
@@ -66,7 +66,6 @@ Public Class AccountsTests
         While CLng(Browser.Sql("aspnetdb.sqlite", "SELECT COUNT(*) FROM Users")) < 3
             b.Register("o")
         End While
-        b.GetPage("Login.aspx")
         Try
             Browser.Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = @p0 WHERE pId IN (SELECT pId FROM Users LIMIT 3)", DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss"))
             b.GetPage("Login.aspx")
@@ -112,7 +111,7 @@ Public Class AccountsTests
         For Each pair In {New String() {"wrong99", "newpass456"}, New String() {"secret123", "abc"}}
             b.GetPage("user/ChangePsd.aspx")
             b.PostBack(New Dictionary(Of String, String) From {{box & "CurrentPassword", pair(0)}, {box & "NewPassword", pair(1)}, {box & "ConfirmNewPassword", pair(1)}, {box & "ChangePasswordPushButton", "Change Password"}})
-            Assert.Contains("ChangePasswordPushButton", b.Html)
+            Assert.Contains("Password incorrect or New Password invalid", b.Html)
         Next
         Dim other As New Browser()
         other.Login(name, "secret123")

@@ -78,6 +78,10 @@ Public Class QuestionsTests
         Return Regex.Matches(list, "\['([^']*)'").Select(Function(m) m.Groups(1).Value).ToList()
     End Function
 
+    Private Shared Function Bytes(dbFile As String, text As String, ParamArray values() As Object) As Byte()
+        Return CType(Browser.Sql(dbFile, text, values), Byte())
+    End Function
+
     Private Shared Function Rows(html As String) As List(Of String)
         Return Regex.Matches(html, "data-k=""(\d+)""").Select(Function(m) m.Groups(1).Value).ToList()
     End Function
@@ -107,9 +111,9 @@ Public Class QuestionsTests
         Dim stage = Browser.UniqueName("小学")
         Assert.Equal("OK", SaveDoc(b, {stage, "三年级", "语文 (上)", "人教版"}, "填空题", "课本 第1页", {1, 2, 3}, {4, 5}))
         Assert.Equal(Members.Member & "|三年级|语文 (上)|人教版|填空题|3|课本 第1页|知识点|描述",
-            Browser.Sql("ShiTi.db", "SELECT [添加者]||'|'||[范围2]||'|'||[范围3]||'|'||[范围4]||'|'||[题型]||'|'||[难度]||'|'||[来源]||'|'||[知识点]||'|'||[描述] FROM [shiti] WHERE [范围1] = @p0", stage))
-        Assert.Equal(New Byte() {1, 2, 3}, Browser.Sql("ShiTi.db", "SELECT [问题] FROM [shiti] WHERE [范围1] = @p0", stage))
-        Assert.Equal(New Byte() {4, 5}, Browser.Sql("ShiTi.db", "SELECT [答案] FROM [shiti] WHERE [范围1] = @p0", stage))
+            CStr(Browser.Sql("ShiTi.db", "SELECT [添加者]||'|'||[范围2]||'|'||[范围3]||'|'||[范围4]||'|'||[题型]||'|'||[难度]||'|'||[来源]||'|'||[知识点]||'|'||[描述] FROM [shiti] WHERE [范围1] = @p0", stage)))
+        Assert.Equal(New Byte() {1, 2, 3}, Bytes("ShiTi.db", "SELECT [问题] FROM [shiti] WHERE [范围1] = @p0", stage))
+        Assert.Equal(New Byte() {4, 5}, Bytes("ShiTi.db", "SELECT [答案] FROM [shiti] WHERE [范围1] = @p0", stage))
         Assert.Equal(before + 1, CLng(Browser.Sql("ShiTi.db", "SELECT [添加试题数] FROM [user] WHERE [姓名] = @p0", Members.Member)))
     End Sub
 
@@ -151,7 +155,8 @@ Public Class QuestionsTests
         Dim b = LoggedIn(Members.Member)
         Dim tiXing = Browser.UniqueName("题型")
         Dim otherName = Browser.UniqueName("other")
-        Dim mine = NewQuestion(Members.Member, Browser.UniqueName("学段"), tiXing)
+        Dim stage = Browser.UniqueName("学段")
+        Dim mine = NewQuestion(Members.Member, stage, tiXing)
         Dim others = NewQuestion(otherName, Browser.UniqueName("学段"), tiXing)
         Dim others2 = NewQuestion(otherName, Browser.UniqueName("学段"), "选择题")
 
@@ -160,7 +165,7 @@ Public Class QuestionsTests
         Assert.Contains("function ShowWordContent(el, flage, id, bIsOwner)", html)
         html = b.PostBack(New Dictionary(Of String, String) From {{Grid & "$f7", tiXing}}, Grid, "FILTER")
         Assert.Equal({mine, others}.Select(Function(i) i.ToString()).OrderBy(Function(s) s), Rows(html).OrderBy(Function(s) s))
-        Assert.Contains("学段: " & Browser.Sql("ShiTi.db", "SELECT [范围1] FROM [shiti] WHERE [ID] = @p0", mine).ToString() & " (1)", html)
+        Assert.Contains(": " & stage & " (1)</td>", html)
         Assert.Contains("ShowWordContent(this,'ask','" & mine & "','True')", html)
         Assert.Contains("ShowWordContent(this,'answer','" & others & "','False')", html)
 
@@ -189,7 +194,7 @@ Public Class QuestionsTests
         Dim source = Regex.Match(html, "name=""(" & Regex.Escape(Grid) & "\$e\d+)"" value=""课本""").Groups(1).Value
         fields(source) = "练习册"
         html = b.PostBack(fields, Grid, "UPD")
-        Assert.Equal(Members.Member & "|练习册|2", Browser.Sql("ShiTi.db", "SELECT [添加者]||'|'||[来源]||'|'||[难度] FROM [shiti] WHERE [ID] = @p0", mine))
+        Assert.Equal(Members.Member & "|练习册|2", CStr(Browser.Sql("ShiTi.db", "SELECT [添加者]||'|'||[来源]||'|'||[难度] FROM [shiti] WHERE [ID] = @p0", mine)))
         Assert.DoesNotContain(others.ToString(), Rows(html))
 
         html = b.PostBack(Nothing, Grid, "DEL|" & VisibleIndex(html, gone))
@@ -212,8 +217,8 @@ Public Class QuestionsTests
         b.Send(New HttpRequestMessage(HttpMethod.Post, "user/ReWriteShiti.aspx?ID=" & id & "&flage=answer") With {
             .Content = New MultipartFormDataContent() From {{New ByteArrayContent({7, 8, 9}), "doc", "Document.doc"}}})
         Assert.Contains("OK", b.Html)
-        Assert.Equal(New Byte() {7, 8, 9}, Browser.Sql("ShiTi.db", "SELECT [答案] FROM [shiti] WHERE [ID] = @p0", id))
-        Assert.Equal("ask " & stage, Text.Encoding.UTF8.GetString(CType(Browser.Sql("ShiTi.db", "SELECT [问题] FROM [shiti] WHERE [ID] = @p0", id), Byte())))
+        Assert.Equal(New Byte() {7, 8, 9}, Bytes("ShiTi.db", "SELECT [答案] FROM [shiti] WHERE [ID] = @p0", id))
+        Assert.Equal("ask " & stage, Text.Encoding.UTF8.GetString(Bytes("ShiTi.db", "SELECT [问题] FROM [shiti] WHERE [ID] = @p0", id)))
         Assert.NotNull(Browser.Sql("ShiTi.db", "SELECT [修改日期] FROM [shiti] WHERE [ID] = @p0", id))
     End Sub
 
@@ -239,7 +244,7 @@ Public Class QuestionsTests
         Assert.Equal("True", b.GetPage("user/ShitiIdListToFolder.aspx?action=clear"))
         Assert.Equal("True", b.GetPage("user/ShitiIdListToFolder.aspx?action=add&list=" & first & "," & second))
         Assert.Equal("True", b.GetPage("user/ShitiIdListToFolder.aspx?action=add&list=" & first))
-        Assert.Equal(first & "," & second, Browser.Sql("ShiTi.db", "SELECT [收藏夹] FROM [user] WHERE [姓名] = @p0", Members.Member))
+        Assert.Equal(first & "," & second, CStr(Browser.Sql("ShiTi.db", "SELECT [收藏夹] FROM [user] WHERE [姓名] = @p0", Members.Member)))
 
         Dim html = b.GetPage("user/LookShiTiFolder.aspx")
         Assert.Contains("onclick=""ShiTiFolder('del')""", html)
