@@ -242,6 +242,21 @@ namespace DevExpress.Web.ASPxGridView
 
         static bool Done(int affected, Exception ex) { return ex == null; }
 
+        // Like the original's editor validation, a posted value that breaks its column's required
+        // or regular-expression rule keeps the edit form open, showing the rule's error text.
+        internal readonly Dictionary<GridViewDataColumn, string> EditErrors = new Dictionary<GridViewDataColumn, string>();
+        bool EditorsValid()
+        {
+            foreach (var c in EditedColumns)
+            {
+                var vs = c.PropertiesEdit.ValidationSettings;
+                string t = Page.Request.Form[EditorName(c)] ?? "", re = vs.RegularExpression.ValidationExpression;
+                if (vs.RequiredField.IsRequired && t.Length == 0) EditErrors[c] = vs.RequiredField.ErrorText;
+                else if (t.Length > 0 && !string.IsNullOrEmpty(re) && !System.Text.RegularExpressions.Regex.IsMatch(t, "^(?:" + re + ")$")) EditErrors[c] = vs.RegularExpression.ErrorText;
+            }
+            return EditErrors.Count == 0;
+        }
+
         // Arguments: PAGE|n, EDIT|visibleIndex, NEW, UPD, CANCEL, DEL|visibleIndex, FILTER, CLEAR.
         public void RaisePostBackEvent(string eventArgument)
         {
@@ -263,6 +278,7 @@ namespace DevExpress.Web.ASPxGridView
                 case "CANCEL": EditingKey = null; IsNewRowEditing = false; break;
                 case "DEL": view.Delete(Keys(Rows[n]), RowValues(Rows[n]), Done); break;
                 case "UPD":
+                    if (!EditorsValid()) break;
                     if (IsNewRowEditing) view.Insert(EditorValues(null), Done);
                     else
                     {

@@ -274,6 +274,9 @@ namespace DevExpress.Web.ASPxGridView.Rendering
 
         string Editor(GridViewDataColumn d, object item, HashSet<GridViewDataColumn> edited)
         {
+            string err;
+            if (grid.EditErrors.TryGetValue(d, out err) || grid.EditErrors.Count > 0 && edited.Contains(d))
+                return d.GetEditorHtml(grid.EditorName(d), grid.Page.Request.Form[grid.EditorName(d)]) + (err == null ? "" : "<span class=\"dxeErrorText\" style=\"color:red\">" + Enc(err) + "</span>");
             if (edited.Contains(d)) return d.GetEditorHtml(grid.EditorName(d), d.GetValue(item));
             return item == null ? "" : d.GetDisplayHtml(item);
         }
