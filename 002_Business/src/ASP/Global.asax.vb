@@ -14,6 +14,12 @@ Public Class global_asax
         ' 在应用程序关闭时引发
     End Sub
 
+    Private Sub Application_BeginRequest(ByVal sender As Object, ByVal e As EventArgs)
+        ' Mono names the charset of a text/html answer only once Response.Charset has been read;
+        ' without it a browser reads the UTF-8 pages that have no meta charset as Latin-1.
+        Dim charset As String = Response.Charset
+    End Sub
+
     Private Sub Application_Error(ByVal sender As Object, ByVal e As EventArgs)
         ' 在出现错误时引发
     End Sub

@@ -34,7 +34,7 @@ Public Class control_lookuserinfo_other_ascx
             "                    <table class=""templatetable"" cellspacing=""1"" cellpadding=""2""  width=""100%"">" & vbCrLf &
             "                        <tbody>" & vbCrLf &
             "                        <tr>" & vbCrLf &
-            "                            <td rowspan=""5""><img alt="""" src='getuserimage.aspx?id=")
+            "                            <td rowspan=""5""><img alt="""" src='GetUserImage.aspx?id=")
         literal.SetStaticString(1, "' width=""100"" /></td>" & vbCrLf &
             "                            <td class=""templatecaption"">姓名：</td>" & vbCrLf &
             "                            <td>")

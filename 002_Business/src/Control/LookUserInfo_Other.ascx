@@ -8,7 +8,7 @@
                     <table class="templatetable" cellspacing="1" cellpadding="2"  width="100%">
                         <tbody>
                         <tr>
-                            <td rowspan="5"><img alt="" src='getuserimage.aspx?id=<%#DataBinder.Eval(Container.DataItem,"id")%>' width="100" /></td>
+                            <td rowspan="5"><img alt="" src='GetUserImage.aspx?id=<%#DataBinder.Eval(Container.DataItem,"id")%>' width="100" /></td>
                             <td class="templatecaption">姓名：</td>
                             <td><%#HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem,"姓名")))%></td>
                             <td class="templatecaption">性别：</td>

@@ -23,6 +23,7 @@ namespace DevExpress.Web.ASPxEditors
         {
             base.AddAttributesToRender(writer);
             writer.AddStyleAttribute(HtmlTextWriterStyle.Display, ClientVisible ? "inline-block" : "none");
+            writer.AddStyleAttribute(HtmlTextWriterStyle.Position, "relative"); // the error text sits to the right
         }
     }
 
@@ -65,7 +66,7 @@ namespace DevExpress.Web.ASPxEditors
         protected override void RenderContents(HtmlTextWriter writer)
         {
             RenderEditor(writer);
-            writer.Write("<span id=\"" + ClientID + "_ET\" class=\"dxeErrorText\" style=\"color:red;display:" +
+            writer.Write("<span id=\"" + ClientID + "_ET\" class=\"dxeErrorText\" style=\"color:red;background:#fff;position:absolute;z-index:1;left:100%;top:0;white-space:nowrap;padding-left:4px;display:" +
                 (IsValid ? "none" : "inline") + "\">" + H(ErrorText) + "</span>");
         }
         protected virtual void RenderEditor(HtmlTextWriter writer) { }
