@@ -36,6 +36,8 @@ Public Class global_asax
         If arg.ToLower() = "username" Then  '按用户缓存
             ' Mono's output cache keys a POST without its form values: a postback is never answered from the cache.
             If context.Request.HttpMethod = "POST" Then Return Guid.NewGuid().ToString()
+            ' ASP.NET answers a VaryByCustom page with "Vary: *", so browsers never reuse it; Mono does not.
+            context.Response.AppendHeader("Vary", "*")
             If Membership.GetUser Is Nothing Then
                 Return "None"
             Else
