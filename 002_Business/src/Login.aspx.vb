@@ -20,8 +20,9 @@ Partial Public Class Login
     End Property
 
     Protected Sub Page_Load(sender As Object, e As System.EventArgs)
-        ' The page is output-cached; a cached copy would skip the trial check below, so every request runs the page.
+        ' The page is output-cached; a cached copy (here or in the browser) would skip the trial check below, so every request runs the page.
         Response.Cache.AddValidationCallback(Sub(c As HttpContext, d As Object, ByRef status As HttpValidationStatus) status = HttpValidationStatus.IgnoreThisRequest, Nothing)
+        Response.Cache.SetNoStore()
         'check reg
         Dim k As shiti.key = New shiti.key()
         ' An empty serial leaves bReg False, so the trial limits below apply.
