@@ -63,15 +63,7 @@ Public Class AccountsTests
     <Fact>
     Public Sub LoginPageSendsToMessageWhileThreeMembersAreOnline()
         Dim b As New Browser()
-        While CLng(Browser.Sql("aspnetdb.sqlite", "SELECT COUNT(*) FROM Users")) < 3
-            b.Register("o")
-        End While
-        Try
-            Browser.Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = @p0 WHERE pId IN (SELECT pId FROM Users LIMIT 3)", DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss"))
-            b.GetPage("Login.aspx")
-        Finally
-            Browser.Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = '2000-01-01 00:00:00'")
-        End Try
+        b.GetWhileThreeMembersOnline("Login.aspx")
         Assert.EndsWith("/message.aspx", b.Url, StringComparison.OrdinalIgnoreCase)
         Assert.Contains("在线用户数不能超过3人", b.Html)
     End Sub

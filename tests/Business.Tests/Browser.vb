@@ -119,6 +119,27 @@ Public Class Browser
         Assert.False(Url.EndsWith("Login.aspx", StringComparison.OrdinalIgnoreCase), "login of " & name & " failed")
     End Sub
 
+    ' A new browser logged in as the member.
+    Public Shared Function LoggedIn(name As String) As Browser
+        Dim b As New Browser()
+        b.Login(name)
+        Return b
+    End Function
+
+    ' Opens a page while three members are online (registering members while fewer exist), then
+    ' marks every member offline again.
+    Public Sub GetWhileThreeMembersOnline(path As String)
+        While CLng(Sql("aspnetdb.sqlite", "SELECT COUNT(*) FROM Users")) < 3
+            Register("o")
+        End While
+        Try
+            Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = @p0 WHERE pId IN (SELECT pId FROM Users LIMIT 3)", DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss"))
+            GetPage(path)
+        Finally
+            Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = '2000-01-01 00:00:00'")
+        End Try
+    End Sub
+
     ' Registers a new member and logs this browser in as it; gives back the name.
     Public Function NewMember(prefix As String) As String
         Dim name = Register(prefix)

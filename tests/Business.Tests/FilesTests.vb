@@ -27,12 +27,6 @@ Public Class FilesTests
         Me.Members = members
     End Sub
 
-    Private Shared Function LoggedIn(name As String) As Browser
-        Dim b As New Browser()
-        b.Login(name)
-        Return b
-    End Function
-
     Private Shared Function NewGroup() As String
         Dim name = Browser.UniqueName("类")
         Browser.Sql("ShiTi.db", "INSERT INTO [filegroup] ([类别]) VALUES (@p0)", name)
@@ -70,7 +64,7 @@ Public Class FilesTests
 
     <Fact>
     Public Sub UploadStoresTheFileInItsCategoryAndCountsIt()
-        Dim b = LoggedIn(Members.A)
+        Dim b = Browser.LoggedIn(Members.A)
         Dim group = NewGroup()
         Dim before = Count("user", "上传文件数", "[姓名]", Members.A)
         Dim html = b.GetPage(Upload)
@@ -89,7 +83,7 @@ Public Class FilesTests
 
     <Fact>
     Public Sub CategoriesPopupAddsRenamesAndDeletesACategory()
-        Dim b = LoggedIn(Members.A)
+        Dim b = Browser.LoggedIn(Members.A)
         b.GetPage(Upload)
         Assert.Contains("aspxGVAddNewRow('ctl00_ContentPlaceHolder1_AddUpLoadGroupWindow1_ASPxGridView1')", b.Html)
         Dim name = Browser.UniqueName("类")
@@ -110,7 +104,7 @@ Public Class FilesTests
 
     <Fact>
     Public Sub LookUpFilesFiltersByCategoryAndByUploader()
-        Dim b = LoggedIn(Members.A)
+        Dim b = Browser.LoggedIn(Members.A)
         Dim g1 = NewGroup(), g2 = NewGroup()
         Dim a1 = Browser.UniqueName("a1_") & ".txt", a2 = Browser.UniqueName("a2_") & ".txt", b1 = Browser.UniqueName("丙") & ".txt"
         b.GetPage(Upload)
@@ -135,7 +129,7 @@ Public Class FilesTests
 
     <Fact>
     Public Sub LookUpFilesPagesKeepTheFilter()
-        Dim b = LoggedIn(Members.A)
+        Dim b = Browser.LoggedIn(Members.A)
         Dim g = NewGroup()
         Dim ids = Enumerable.Range(0, 13).Select(Function(i) NewFile(Members.B, g, "页" & i & "_" & g & ".txt", age:=60 - i)).ToList()
         Dim html = b.GetPage("user/LookUpLoadFiles.aspx")
@@ -151,7 +145,7 @@ Public Class FilesTests
 
     <Fact>
     Public Sub DownloadSendsTheFileWithNameAndTypeAndCountsIt()
-        Dim b = LoggedIn(Members.A)
+        Dim b = Browser.LoggedIn(Members.A)
         Dim name = Browser.UniqueName("下载 文件") & ".doc"
         Dim data = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 251)).ToArray()
         Dim id = NewFile(Members.B, "默认分类", name, data)
@@ -172,7 +166,7 @@ Public Class FilesTests
     <InlineData("c.rtf", "application/rtf")>
     <InlineData("d.bin", "application/octet-stream")>
     Public Sub DownloadTypeFollowsTheExtension(fileName As String, type As String)
-        Dim b = LoggedIn(Members.A)
+        Dim b = Browser.LoggedIn(Members.A)
         Dim id = NewFile(Members.A, "默认分类", fileName)
         Assert.Equal(type, b.GetBytes("user/DownLoadFiles.aspx?id=" & id).Content.Headers.ContentType.MediaType)
     End Sub
@@ -184,7 +178,7 @@ Public Class FilesTests
         Dim gone = NewFile(Members.A, g1, Browser.UniqueName("删") & ".txt")
         Dim other = Browser.UniqueName("他人") & ".txt"
         NewFile(Members.B, g1, other)
-        Dim b = LoggedIn(Members.A)
+        Dim b = Browser.LoggedIn(Members.A)
         Dim html = b.GetPage("user/LookUpLoadFiles_My.aspx")
         Assert.DoesNotContain(other, html)
         html = b.PostBack(Nothing, MyGrid, "EDIT|" & RowIndex(html, keep))

@@ -8,7 +8,7 @@ Public Class NewsLinksTests
     Private Const Grid = "ctl00$ContentPlaceHolder1$SiteLink1$ASPxGridView1"
 
     Private Shared Function Admin() As Browser
-        Return ShellTests.LoggedIn(ShellTests.AdminName.Value)
+        Return Browser.LoggedIn(ShellTests.AdminName.Value)
     End Function
 
     ' Submits ~/admin/NewsEdit.aspx as the page is (add, or edit when opened with ?id=).

@@ -26,12 +26,6 @@ Public Class PapersTests
         Me.Members = members
     End Sub
 
-    Private Shared Function LoggedIn(name As String) As Browser
-        Dim b As New Browser()
-        b.Login(name)
-        Return b
-    End Function
-
     ' A [shiti] row as SaveDoc leaves it, with text documents; gives its ID.
     Private Shared Function NewQuestion(owner As String, tiXing As String, ask As String, answer As String) As Long
         Return CLng(Browser.Sql("ShiTi.db", "INSERT INTO [shiti] ([添加者],[范围1],[范围2],[范围3],[范围4],[题型],[难度],[问题],[答案],[添加日期]) " &
@@ -85,7 +79,7 @@ Public Class PapersTests
         Dim c1 = NewQuestion(Members.Member, "选择题", "C1Q" & tag, "C1A" & tag)
         Dim c2 = NewQuestion(Members.Member, "选择题", "C2Q" & tag, "C2A" & tag)
         Dim f1 = NewQuestion(Members.Member, "填空题", "F1Q" & tag, "F1A" & tag)
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim before = PaperCount(Members.Member)
         Dim listed = RunWizard(b, c2 & "," & f1 & "," & c1,
             New Dictionary(Of String, String()) From {{"选择题", {"1", "SC" & tag}}, {"填空题", {"1", "SF" & tag}}},
@@ -135,7 +129,7 @@ Public Class PapersTests
         Assert.Contains("alert('登录超时，请重新登录！')", anonymous.Html)
         Assert.Equal("", PaperLink(anonymous.Html))
 
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim before = PaperCount(Members.Member)
         RunWizard(b, q.ToString(), judge, noFields, nothingChecked)
         Assert.Equal("", PaperLink(b.Html))
@@ -145,15 +139,7 @@ Public Class PapersTests
     <Fact>
     Public Sub WizardSendsToMessageWhileThreeMembersAreOnline()
         Dim b As New Browser()
-        While CLng(Browser.Sql("aspnetdb.sqlite", "SELECT COUNT(*) FROM Users")) < 3
-            b.Register("po")
-        End While
-        Try
-            Browser.Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = @p0 WHERE pId IN (SELECT pId FROM Users LIMIT 3)", DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss"))
-            b.GetPage("CreateShiJuan.aspx?idList=1")
-        Finally
-            Browser.Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = '2000-01-01 00:00:00'")
-        End Try
+        b.GetWhileThreeMembersOnline("CreateShiJuan.aspx?idList=1")
         Assert.EndsWith("/message.aspx", b.Url, StringComparison.OrdinalIgnoreCase)
         Assert.Contains("在线用户数不能超过3人", b.Html)
     End Sub
@@ -162,7 +148,7 @@ Public Class PapersTests
     Public Sub AdminDeletesAnyMembersQuestion()
         Dim owner = Browser.UniqueName("po")
         Dim id = NewQuestion(owner, "选择题", "DQ", "DA")
-        Dim b = LoggedIn(Members.Admin)
+        Dim b = Browser.LoggedIn(Members.Admin)
         b.GetPage("admin/LookAllShiTi.aspx")
         ' The admin narrows the list to the owner's questions in the filter row (column 2 is 添加者).
         Dim fields As New Dictionary(Of String, String) From {{Grid & "$f2", owner}}
@@ -176,7 +162,7 @@ Public Class PapersTests
 
     <Fact>
     Public Sub MembersAreSentToLoginFromTheAdminPages()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         For Each page In {"admin/LookAllShiTi.aspx", "admin/SetShiTiInfo.aspx"}
             b.GetPage(page)
             Assert.EndsWith("/Login.aspx", b.Url, StringComparison.OrdinalIgnoreCase)
@@ -189,7 +175,7 @@ Public Class PapersTests
         Dim saved = IO.File.ReadAllBytes(file)
         Dim tag = Browser.UniqueName("")
         Try
-            Dim b = LoggedIn(Members.Admin)
+            Dim b = Browser.LoggedIn(Members.Admin)
             b.GetPage("admin/SetShiTiInfo.aspx")
             b.PostBack(New Dictionary(Of String, String) From {{Info & "ASPxTextBox_fanwei1", "R" & tag}, {Info & "ASPxTextBox_fanwei1_title", "RT" & tag},
                 {Info & "Button_SaveFanWeiInfo", "保存"}})
@@ -226,7 +212,7 @@ Public Class PapersTests
         Dim saved = IO.File.ReadAllBytes(file)
         Dim tag = Browser.UniqueName("")
         Try
-            Dim b = LoggedIn(Members.Admin)
+            Dim b = Browser.LoggedIn(Members.Admin)
             b.GetPage("admin/SetShiTiInfo.aspx")
             Dim types = Function() Regex.Matches(Regex.Match(b.Html, "<select[^>]*ASPxListBox1_I"".*?</select>", RegexOptions.Singleline).Value, "<option ").Count
             Dim count = types()

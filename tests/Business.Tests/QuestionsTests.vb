@@ -29,12 +29,6 @@ Public Class QuestionsTests
         Me.Members = members
     End Sub
 
-    Private Shared Function LoggedIn(name As String) As Browser
-        Dim b As New Browser()
-        b.Login(name)
-        Return b
-    End Function
-
     ' JavaScript's escape(), which the edit page's script applies to each field it posts.
     Private Shared Function JsEscape(s As String) As String
         Dim sb As New Text.StringBuilder()
@@ -96,7 +90,7 @@ Public Class QuestionsTests
 
     <Fact>
     Public Sub EditPageSubmitsAQuestionThroughSaveDoc()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim html = b.GetPage("user/ShiTiEdit.aspx")
         Dim info = XDocument.Load(IO.Path.Combine(Browser.SiteRoot, "App_Data", "shitiInfo.xml"))
         Dim types = Regex.Matches(Regex.Match(html, "name=""" & Regex.Escape(Cp) & "ASPxComboBox_tixing"".*?</select>").Value, "<option value=""([^""]*)""").Select(Function(m) m.Groups(1).Value)
@@ -119,7 +113,7 @@ Public Class QuestionsTests
 
     <Fact>
     Public Sub SaveDocWithoutDocumentsAnswersMinusOneAndStoresNothing()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim before = CLng(Browser.Sql("ShiTi.db", "SELECT [添加试题数] FROM [user] WHERE [姓名] = @p0", Members.Member))
         Dim stage = Browser.UniqueName("空")
         Assert.Equal("-1", SaveDoc(b, {stage, "a", "b", "c"}, "选择题", "", Nothing, Nothing))
@@ -130,7 +124,7 @@ Public Class QuestionsTests
     ' Each scope list offers the values that earlier questions hold under the scopes chosen above it.
     <Fact>
     Public Sub ScopeListsRefillFromEarlierQuestions()
-        Dim b = LoggedIn(Members.Fresh)
+        Dim b = Browser.LoggedIn(Members.Fresh)
         Dim stage = Browser.UniqueName("初中")
         Dim other = Browser.UniqueName("高中")
         Assert.Equal("OK", SaveDoc(b, {stage, "七年级", "数学", "人教版"}, "选择题", "", {1}, {2}))
@@ -152,7 +146,7 @@ Public Class QuestionsTests
     ' the popup whether the member added the question (only then can it be saved).
     <Fact>
     Public Sub LookShiTiListsGroupsAndFiltersAllQuestions()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim tiXing = Browser.UniqueName("题型")
         Dim otherName = Browser.UniqueName("other")
         Dim stage = Browser.UniqueName("学段")
@@ -177,7 +171,7 @@ Public Class QuestionsTests
     ' postbacks that edit and delete them.
     <Fact>
     Public Sub MyQuestionsKeepEditAndDeleteAcrossPostbacks()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim mine = NewQuestion(Members.Member, Browser.UniqueName("学段"), "选择题")
         Dim gone = NewQuestion(Members.Member, Browser.UniqueName("学段"), "选择题")
         Dim others = NewQuestion(Browser.UniqueName("other"), Browser.UniqueName("学段"), "选择题")
@@ -206,7 +200,7 @@ Public Class QuestionsTests
     ' The popup shows a document through GetDoc.aspx and saves a changed one through ReWriteShiti.aspx.
     <Fact>
     Public Sub ViewsAndReplacesAQuestionDocument()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim stage = Browser.UniqueName("学段")
         Dim id = NewQuestion(Members.Member, stage, "选择题")
         Dim html = b.GetPage("user/LookShiTi.aspx")
@@ -224,7 +218,7 @@ Public Class QuestionsTests
 
     <Fact>
     Public Sub DocumentAndFolderPagesRefuseMissingParameters()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim res = b.GetBytes("user/GetDoc.aspx?id=1")
         Assert.Equal(HttpStatusCode.InternalServerError, res.StatusCode)
         Assert.Contains("非法获取文档！", res.Content.ReadAsStringAsync().Result)
@@ -237,7 +231,7 @@ Public Class QuestionsTests
     ' and clears them all.
     <Fact>
     Public Sub FavouritesAddListRemoveAndClear()
-        Dim b = LoggedIn(Members.Member)
+        Dim b = Browser.LoggedIn(Members.Member)
         Dim first = NewQuestion(Members.Member, Browser.UniqueName("学段"), "选择题")
         Dim second = NewQuestion(Browser.UniqueName("other"), Browser.UniqueName("学段"), "填空题")
         Assert.Contains("'../user/ShitiIdListToFolder.aspx?action=add&list=' + list", b.GetPage("user/LookShiTi.aspx"))

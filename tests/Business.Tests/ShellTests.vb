@@ -11,12 +11,6 @@ Public Class ShellTests
         Return name
     End Function
 
-    Public Shared Function LoggedIn(name As String) As Browser
-        Dim b As New Browser()
-        b.Login(name)
-        Return b
-    End Function
-
     Private Const Png1x1 As String = "iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAIAAACQd1PeAAAADElEQVR4nGP4z8AAAAMBAQDJ/pLvAAAAAElFTkSuQmCC"
 
     <Fact>
@@ -27,7 +21,7 @@ Public Class ShellTests
         Dim fileId = Browser.Sql("ShiTi.db", "INSERT INTO [file] ([上传者], [类别], [文件名], [下载次数]) VALUES (@p0, '默认分类', @p0, 2000000000); SELECT last_insert_rowid()", tag)
         Browser.Sql("ShiTi.db", "INSERT INTO SiteLink ([显示文本], [链结]) VALUES (@p0, 'http://example.com/w2')", tag)
         Try
-            Dim b = LoggedIn(AdminName.Value)   ' an administrator's home page is never served from the output cache
+            Dim b = Browser.LoggedIn(AdminName.Value)   ' an administrator's home page is never served from the output cache
             Dim html = b.GetPage("index.aspx")
             Assert.Contains("<h2>" & tag & "</h2>", html)
             Assert.Contains("<p>正文</p>", html)
@@ -44,7 +38,7 @@ Public Class ShellTests
 
     <Fact>
     Public Sub AdminSwitchesWebPartsModes()
-        Dim b = LoggedIn(AdminName.Value)
+        Dim b = Browser.LoggedIn(AdminName.Value)
         Dim html = b.GetPage("index.aspx")
         Assert.Matches("Button_Browser"" value=""浏览模式"" disabled=""disabled""", html)
         Assert.DoesNotContain("CatalogZone1", html)
@@ -67,7 +61,7 @@ Public Class ShellTests
         Dim name = AdminName.Value
         Browser.Sql("ShiTi.db", "INSERT INTO usermsg ([姓名], [发送者], [消息], [日期]) VALUES (@p0, 'x', 'a', '2020-01-01'), (@p0, 'x', 'b', '2020-01-01'), ('其他人', 'x', 'c', '2020-01-01')", name)
         Try
-            Dim b = LoggedIn(name)
+            Dim b = Browser.LoggedIn(name)
             html = b.GetPage("index.aspx")
             Dim count = Convert.ToInt32(Browser.Sql("ShiTi.db", "SELECT COUNT(*) FROM usermsg WHERE [姓名] = @p0", name))
             Assert.Contains(">" & name & " 你好！</span>", html)
