@@ -1,18 +1,24 @@
 Imports System.Collections.Specialized
+Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' Mono's SQLite membership provider, reached through this class because its own
 ''' GetNumberOfUsersOnline casts SQLite's 64-bit count to Int32 and always fails; the online count
 ''' is taken from the members' IsOnline instead; and because it never checks minRequiredPasswordLength,
-''' CreateUser and ChangePassword refuse shorter passwords here. Everything else is the SQLite provider's.
+''' CreateUser and ChangePassword refuse shorter passwords here; and because it never counts wrong passwords,
+''' ValidateUser counts them within PasswordAttemptWindow minutes, locks the member out when the count
+''' reaches MaxInvalidPasswordAttempts and resets it on a right password. Everything else is the SQLite provider's.
 ''' </summary>
 Public Class OnlineMembershipProvider
     Inherits MembershipProvider
 
     Private inner As MembershipProvider = CType(Activator.CreateInstance(Type.GetType("System.Web.Security.SqliteMembershipProvider, System.Web"), True), MembershipProvider)
 
+    Private connectionString As String
+
     Public Overrides Sub Initialize(ByVal name As String, ByVal config As NameValueCollection)
         MyBase.Initialize(name, New NameValueCollection())
+        connectionString = System.Configuration.ConfigurationManager.ConnectionStrings(config("connectionStringName")).ConnectionString
         inner.Initialize(name, config)
     End Sub
 
@@ -158,6 +164,37 @@ Public Class OnlineMembershipProvider
     End Sub
 
     Public Overrides Function ValidateUser(ByVal username As String, ByVal password As String) As Boolean
-        Return inner.ValidateUser(username, password)
+        Dim valid As Boolean = inner.ValidateUser(username, password)
+        Using cn As New SqliteConnection(connectionString), cmd As SqliteCommand = cn.CreateCommand()
+            cmd.Parameters.AddWithValue("@Username", username)
+            cmd.Parameters.AddWithValue("@ApplicationName", ApplicationName)
+            cmd.Parameters.AddWithValue("@Now", DateTime.Now)
+            cn.Open()
+            If valid Then
+                cmd.CommandText = "UPDATE Users SET FailedPasswordAttemptCount = 0 WHERE Username = @Username AND ApplicationName = @ApplicationName"
+                cmd.ExecuteNonQuery()
+                Return True
+            End If
+            ' A wrong password of a member that is not locked out yet.
+            cmd.CommandText = "SELECT FailedPasswordAttemptCount, FailedPasswordAttemptWindowStart FROM Users WHERE Username = @Username AND ApplicationName = @ApplicationName AND IsLockedOut = 0"
+            Dim count As Integer, windowStart As DateTime
+            Using reader As SqliteDataReader = cmd.ExecuteReader()
+                If Not reader.Read() Then Return False
+                count = If(reader.IsDBNull(0), 0, reader.GetInt32(0))
+                windowStart = If(reader.IsDBNull(1), DateTime.MinValue, reader.GetDateTime(1))
+            End Using
+            If count = 0 OrElse windowStart.AddMinutes(PasswordAttemptWindow) < DateTime.Now Then
+                count = 1
+                windowStart = DateTime.Now
+            Else
+                count += 1
+            End If
+            cmd.Parameters.AddWithValue("@Count", count)
+            cmd.Parameters.AddWithValue("@WindowStart", windowStart)
+            cmd.Parameters.AddWithValue("@IsLockedOut", count >= MaxInvalidPasswordAttempts)
+            cmd.CommandText = "UPDATE Users SET FailedPasswordAttemptCount = @Count, FailedPasswordAttemptWindowStart = @WindowStart, IsLockedOut = @IsLockedOut, LastLockedOutDate = CASE WHEN @IsLockedOut THEN @Now ELSE LastLockedOutDate END WHERE Username = @Username AND ApplicationName = @ApplicationName"
+            cmd.ExecuteNonQuery()
+        End Using
+        Return False
     End Function
 End Class

@@ -110,13 +110,17 @@ Public Class Browser
     End Function
 
     ' Logs in through ~/Login.aspx, first marking every member offline (the trial copy refuses a
-    ' login while 3 or more are online).
-    Public Sub Login(name As String, Optional password As String = "secret123")
+    ' login while 3 or more are online); True when the site let the member in.
+    Public Function TryLogin(name As String, Optional password As String = "secret123") As Boolean
         Sql("aspnetdb.sqlite", "UPDATE Users SET LastActivityDate = '2000-01-01 00:00:00'")
         GetPage("Login.aspx")
         PostBack(New Dictionary(Of String, String) From {{"ctl00$ContentPlaceHolder1$Login1$UserName", name},
             {"ctl00$ContentPlaceHolder1$Login1$Password", password}, {"ctl00$ContentPlaceHolder1$Login1$LoginButton", "登录"}})
-        Assert.False(Url.EndsWith("Login.aspx", StringComparison.OrdinalIgnoreCase), "login of " & name & " failed")
+        Return Not Url.EndsWith("Login.aspx", StringComparison.OrdinalIgnoreCase)
+    End Function
+
+    Public Sub Login(name As String, Optional password As String = "secret123")
+        Assert.True(TryLogin(name, password), "login of " & name & " failed")
     End Sub
 
     ' A new browser logged in as the member.

@@ -133,7 +133,11 @@ Public Class MembersTests
     Public Sub AdminUnlocksAndDeletesAMember()
         Dim b As New Browser()
         Dim target = b.Register("00lk")
-        Browser.Sql("aspnetdb.sqlite", "UPDATE Users SET IsLockedOut = 1 WHERE Username = @p0", target)
+        Dim t As New Browser()
+        For i = 1 To 5
+            Assert.False(t.TryLogin(target, "wrong123"))
+        Next
+        Assert.False(t.TryLogin(target))
         Dim admin = b.Register("00ad")
         Browser.MakeAdmin(admin)
         b.Login(admin)
@@ -149,7 +153,7 @@ Public Class MembersTests
         b.Html = page : b.Url = url
         b.PostBack(Nothing, Cp & "ASPxGridView1")
         Assert.DoesNotContain("UnLockUser('" & target & "')", b.Html)
-        Assert.Equal(0L, Browser.Sql("aspnetdb.sqlite", "SELECT IsLockedOut FROM Users WHERE Username = @p0", target))
+        Assert.True(t.TryLogin(target))
 
         page = b.Html
         Assert.Equal("true", Service(b, "DeleteUser", target))
@@ -158,6 +162,21 @@ Public Class MembersTests
         Assert.DoesNotContain("OnShowUserInfo(this,'" & target & "')", b.Html)
         Assert.Equal(0L, Browser.Sql("aspnetdb.sqlite", "SELECT COUNT(*) FROM Users WHERE Username = @p0", target))
         Assert.Equal(0L, Browser.Sql("ShiTi.db", "SELECT COUNT(*) FROM [user] WHERE [姓名] = @p0", target))
+    End Sub
+
+    <Fact>
+    Public Sub RightPasswordResetsTheCountOfWrongOnes()
+        Dim b As New Browser()
+        Dim name = b.Register("cnt")
+        For i = 1 To 4
+            Assert.False(b.TryLogin(name, "wrong123"))
+        Next
+        Assert.True(b.TryLogin(name))
+        For i = 1 To 4
+            Assert.False(b.TryLogin(name, "wrong123"))
+        Next
+        Assert.Equal(0L, Browser.Sql("aspnetdb.sqlite", "SELECT IsLockedOut FROM Users WHERE Username = @p0", name))
+        Assert.True(b.TryLogin(name))
     End Sub
 
     <Fact>
