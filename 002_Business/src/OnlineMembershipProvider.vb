@@ -165,10 +165,11 @@ Public Class OnlineMembershipProvider
 
     Public Overrides Function ValidateUser(ByVal username As String, ByVal password As String) As Boolean
         Dim valid As Boolean = inner.ValidateUser(username, password)
+        Dim now As DateTime = DateTime.Now
         Using cn As New SqliteConnection(connectionString), cmd As SqliteCommand = cn.CreateCommand()
             cmd.Parameters.AddWithValue("@Username", username)
             cmd.Parameters.AddWithValue("@ApplicationName", ApplicationName)
-            cmd.Parameters.AddWithValue("@Now", DateTime.Now)
+            cmd.Parameters.AddWithValue("@Now", now)
             cn.Open()
             If valid Then
                 cmd.CommandText = "UPDATE Users SET FailedPasswordAttemptCount = 0 WHERE Username = @Username AND ApplicationName = @ApplicationName"
@@ -183,9 +184,9 @@ Public Class OnlineMembershipProvider
                 count = If(reader.IsDBNull(0), 0, reader.GetInt32(0))
                 windowStart = If(reader.IsDBNull(1), DateTime.MinValue, reader.GetDateTime(1))
             End Using
-            If count = 0 OrElse windowStart.AddMinutes(PasswordAttemptWindow) < DateTime.Now Then
+            If count = 0 OrElse windowStart.AddMinutes(PasswordAttemptWindow) < now Then
                 count = 1
-                windowStart = DateTime.Now
+                windowStart = now
             Else
                 count += 1
             End If
