@@ -7,7 +7,8 @@ Imports Mono.Data.Sqlite
 ''' is taken from the members' IsOnline instead; and because it never checks minRequiredPasswordLength,
 ''' CreateUser and ChangePassword refuse shorter passwords here; and because it never counts wrong passwords,
 ''' ValidateUser counts them within PasswordAttemptWindow minutes, locks the member out when the count
-''' reaches MaxInvalidPasswordAttempts and resets it on a right password. Everything else is the SQLite provider's.
+''' reaches MaxInvalidPasswordAttempts and resets it on a right password; and because its UnlockUser leaves that count,
+''' UnlockUser resets it too. Everything else is the SQLite provider's.
 ''' </summary>
 Public Class OnlineMembershipProvider
     Inherits MembershipProvider
@@ -156,7 +157,15 @@ Public Class OnlineMembershipProvider
     End Function
 
     Public Overrides Function UnlockUser(ByVal userName As String) As Boolean
-        Return inner.UnlockUser(userName)
+        If Not inner.UnlockUser(userName) Then Return False
+        Using cn As New SqliteConnection(connectionString), cmd As SqliteCommand = cn.CreateCommand()
+            cmd.CommandText = "UPDATE Users SET FailedPasswordAttemptCount = 0 WHERE Username = @Username AND ApplicationName = @ApplicationName"
+            cmd.Parameters.AddWithValue("@Username", userName)
+            cmd.Parameters.AddWithValue("@ApplicationName", ApplicationName)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Return True
     End Function
 
     Public Overrides Sub UpdateUser(ByVal user As MembershipUser)

@@ -153,6 +153,7 @@ Public Class MembersTests
         b.Html = page : b.Url = url
         b.PostBack(Nothing, Cp & "ASPxGridView1")
         Assert.DoesNotContain("UnLockUser('" & target & "')", b.Html)
+        Assert.False(t.TryLogin(target, "wrong123"))
         Assert.True(t.TryLogin(target))
 
         page = b.Html
