@@ -158,33 +158,35 @@ Public Class OnlineMembershipProvider
 
     Public Overrides Function UnlockUser(ByVal userName As String) As Boolean
         If Not inner.UnlockUser(userName) Then Return False
+        ResetFailedPasswordAttemptCount(userName)
+        Return True
+    End Function
+
+    Private Sub ResetFailedPasswordAttemptCount(ByVal username As String)
         Using cn As New SqliteConnection(connectionString), cmd As SqliteCommand = cn.CreateCommand()
             cmd.CommandText = "UPDATE Users SET FailedPasswordAttemptCount = 0 WHERE Username = @Username AND ApplicationName = @ApplicationName"
-            cmd.Parameters.AddWithValue("@Username", userName)
+            cmd.Parameters.AddWithValue("@Username", username)
             cmd.Parameters.AddWithValue("@ApplicationName", ApplicationName)
             cn.Open()
             cmd.ExecuteNonQuery()
         End Using
-        Return True
-    End Function
+    End Sub
 
     Public Overrides Sub UpdateUser(ByVal user As MembershipUser)
         inner.UpdateUser(user)
     End Sub
 
     Public Overrides Function ValidateUser(ByVal username As String, ByVal password As String) As Boolean
-        Dim valid As Boolean = inner.ValidateUser(username, password)
+        If inner.ValidateUser(username, password) Then
+            ResetFailedPasswordAttemptCount(username)
+            Return True
+        End If
         Dim now As DateTime = DateTime.Now
         Using cn As New SqliteConnection(connectionString), cmd As SqliteCommand = cn.CreateCommand()
             cmd.Parameters.AddWithValue("@Username", username)
             cmd.Parameters.AddWithValue("@ApplicationName", ApplicationName)
             cmd.Parameters.AddWithValue("@Now", now)
             cn.Open()
-            If valid Then
-                cmd.CommandText = "UPDATE Users SET FailedPasswordAttemptCount = 0 WHERE Username = @Username AND ApplicationName = @ApplicationName"
-                cmd.ExecuteNonQuery()
-                Return True
-            End If
             ' A wrong password of a member that is not locked out yet.
             cmd.CommandText = "SELECT FailedPasswordAttemptCount, FailedPasswordAttemptWindowStart FROM Users WHERE Username = @Username AND ApplicationName = @ApplicationName AND IsLockedOut = 0"
             Dim count As Integer, windowStart As DateTime
