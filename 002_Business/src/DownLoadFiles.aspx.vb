@@ -47,7 +47,8 @@ Public Class user_DownLoadFiles
     End Sub
     Private Function checktype(ByVal filename As String) As String
         filename = filename.TrimEnd()
-        Dim strtype As String = filename.Substring(filename.LastIndexOf("."))
+        ' A name without a dot is taken whole and matches none of the extensions below.
+        Dim strtype As String = filename.Substring(Math.Max(filename.LastIndexOf("."), 0))
         strtype = strtype.Trim.ToLower() & " "
         Select Case strtype
 

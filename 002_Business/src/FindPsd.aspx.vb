@@ -54,10 +54,11 @@ Partial Public Class FindPsd
                 Return
             End If
 
-            ' A wrong answer raises MembershipPasswordException, whose message is shown. Any other
-            ' exception is not caught here.
+            ' The answer is only checked here; the password changes at the next step. A wrong answer
+            ' raises MembershipPasswordException, whose message is shown. Any other exception is not
+            ' caught here.
             Try
-                Membership.GetUser(ASPxTextBox_UserName.Text.TrimEnd).ResetPassword(ASPxTextBox_Answer.Text.TrimEnd)
+                If Not CType(Membership.Provider, OnlineMembershipProvider).CheckPasswordAnswer(ASPxTextBox_UserName.Text.TrimEnd, ASPxTextBox_Answer.Text.TrimEnd) Then Throw New MembershipPasswordException("问题答案错误！")
             Catch ex As MembershipPasswordException
                 ASPxLabel_Step2ErrorMsg.Visible = True
                 ASPxLabel_Step2ErrorMsg.Text = ex.Message

@@ -14,6 +14,7 @@ Partial Class Control_LookShiTiAll
     Public Property bIsUserEdit() As Boolean
         Set(ByVal value As Boolean)
             _bIsUserEdit = value
+            ViewState("bIsUserEdit") = value
             If _bIsUserEdit Then
                 ' Single quotes in the user name are doubled so the name stays one string literal
                 ' in the filter expression. Membership.GetUser returns Nothing when nobody is
@@ -57,6 +58,10 @@ Partial Class Control_LookShiTiAll
             ASPxGridView1.Columns("范围2").Caption = ShiTiInfo.GetGroupName(Page, "范围2")
             ASPxGridView1.Columns("范围3").Caption = ShiTiInfo.GetGroupName(Page, "范围3")
             ASPxGridView1.Columns("范围4").Caption = ShiTiInfo.GetGroupName(Page, "范围4")
+        ElseIf CBool(ViewState("bIsUserEdit")) Then
+            ' 我的试题 was chosen on an earlier request: the flag and the filter stay for this one.
+            _bIsUserEdit = True
+            SqlDataSource1.FilterExpression = "添加者='" + Membership.GetUser.UserName.Replace("'", "''") + "'"
         End If
 
         ' On a postback the grid keeps the columns that a mode (我的试题) set before.

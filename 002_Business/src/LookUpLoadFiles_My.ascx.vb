@@ -20,11 +20,14 @@ Public Class Control_LookUpLoadFiles_My
         End Set
     End Property
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The filter is not kept between requests, so it is set on every load, postbacks included.
+        If Not _IsManagerMode Then
+            ' Doubling single quotes keeps a user name that contains one inside the filter's
+            ' string literal; a signed-in user is required.
+            Me.SqlDataSource1.FilterExpression = "上传者='" & Membership.GetUser.UserName.Replace("'", "''") & "'"
+        End If
         If Not Page.IsPostBack Then
             If Not _IsManagerMode Then
-                ' Doubling single quotes keeps a user name that contains one inside the filter's
-                ' string literal; a signed-in user is required.
-                Me.SqlDataSource1.FilterExpression = "上传者='" & Membership.GetUser.UserName.Replace("'", "''") & "'"
                 Me.ASPxGridView1.Columns(1).Visible = False
                 Me.ASPxGridView1.DataBind()
             End If

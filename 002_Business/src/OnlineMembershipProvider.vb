@@ -8,7 +8,8 @@ Imports Mono.Data.Sqlite
 ''' CreateUser and ChangePassword refuse shorter passwords here; and because it never counts wrong passwords,
 ''' ValidateUser counts them within PasswordAttemptWindow minutes, locks the member out when the count
 ''' reaches MaxInvalidPasswordAttempts and resets it on a right password; and because its UnlockUser leaves that count,
-''' UnlockUser resets it too. Everything else is the SQLite provider's.
+''' UnlockUser resets it too; CheckPasswordAnswer checks a password answer without the reset that ResetPassword
+''' does. Everything else is the SQLite provider's.
 ''' </summary>
 Public Class OnlineMembershipProvider
     Inherits MembershipProvider
@@ -154,6 +155,22 @@ Public Class OnlineMembershipProvider
             ' A wrong answer: the SQLite provider's failure count never opens its connection and throws this instead.
             Throw New MembershipPasswordException("问题答案错误！", ex)
         End Try
+    End Function
+
+    ''' <summary>
+    ''' Whether the answer is the member's password answer, checked as the SQLite provider's ResetPassword
+    ''' checks it, but without resetting the password.
+    ''' </summary>
+    Public Function CheckPasswordAnswer(ByVal username As String, ByVal answer As String) As Boolean
+        Using cn As New SqliteConnection(connectionString), cmd As SqliteCommand = cn.CreateCommand()
+            cmd.CommandText = "SELECT PasswordAnswer FROM Users WHERE Username = @Username AND ApplicationName = @ApplicationName"
+            cmd.Parameters.AddWithValue("@Username", username)
+            cmd.Parameters.AddWithValue("@ApplicationName", ApplicationName)
+            cn.Open()
+            Dim stored As Object = cmd.ExecuteScalar()
+            If stored Is Nothing OrElse IsDBNull(stored) Then Return False
+            Return CBool(inner.GetType().GetMethod("CheckPassword", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(inner, New Object() {answer, stored}))
+        End Using
     End Function
 
     Public Overrides Function UnlockUser(ByVal userName As String) As Boolean

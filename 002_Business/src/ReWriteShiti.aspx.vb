@@ -47,12 +47,12 @@ Partial Public Class user_ReWriteShiti
                     sqlcm.Parameters.AddWithValue("@ID", strID)
 
                     sqlcm.ExecuteNonQuery()
+                    Response.Write("OK")
 
                 End If
 
                 updateConn.Close()
 
-                Response.Write("OK")
 
             Catch ex As Exception
                 Throw ex

@@ -46,6 +46,8 @@ Partial Public Class Control_SiteNews
         pds.AllowPaging = True
         ' Five items per page, so 12 news rows give 3 pages.
         pds.PageSize = 5
+        ' After a delete the page asked for may lie past the last one: show the last one then.
+        If pds.CurrentPageIndex >= pds.PageCount Then pds.CurrentPageIndex = Math.Max(pds.PageCount - 1, 0)
 
 
         ' With one page or none the pager is hidden.

@@ -63,10 +63,10 @@ Public Class WebService
 
     <WebMethod()> _
     Public Function DeleteUser(ByVal username As String) As Boolean
-        If String.IsNullOrEmpty(username) Then
+        If String.IsNullOrEmpty(username) OrElse Not Me.User.IsInRole("admin") Then
             Return False
         End If
-        Dim reslut As Boolean = UserInfoClass.DeleteUser(username)
+        Dim reslut As Boolean = UserInfoClass.DeleteUser(username.TrimEnd())
         If reslut Then
             If Membership.DeleteUser(username.TrimEnd()) Then
                 Return True
@@ -81,7 +81,7 @@ Public Class WebService
     <WebMethod()> _
     Public Function UnLockUser(ByVal username As String) As Boolean
         Dim reslut As Boolean = False
-        If String.IsNullOrEmpty(username) Then
+        If String.IsNullOrEmpty(username) OrElse Not Me.User.IsInRole("admin") Then
             Return reslut
         End If
         Dim user As MembershipUser = Membership.GetUser(username.TrimEnd())

@@ -141,6 +141,7 @@ Public Class AccountsTests
         Dim name = b.Register("f")
         Assert.Contains(">q<", Step1(b, name))
         NextStep(b, New Dictionary(Of String, String) From {{Cp & "Wizard1$ASPxTextBox_Answer", "a"}})
+        Assert.True(New Browser().TryLogin(name), "the password changed before the new one was given")
         Assert.Contains("密码修改成功", NextStep(b, New Dictionary(Of String, String) From {{Cp & "Wizard1$ASPxTextBox_Psd", "found789"}, {Cp & "Wizard1$ASPxTextBox_Psd2", "found789"}}))
         b.Login(name, "found789")
     End Sub

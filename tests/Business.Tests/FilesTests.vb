@@ -165,6 +165,7 @@ Public Class FilesTests
     <InlineData("b.jpeg", "image/jpeg")>
     <InlineData("c.rtf", "application/rtf")>
     <InlineData("d.bin", "application/octet-stream")>
+    <InlineData("readme", "application/octet-stream")>
     Public Sub DownloadTypeFollowsTheExtension(fileName As String, type As String)
         Dim b = Browser.LoggedIn(Members.A)
         Dim id = NewFile(Members.A, "默认分类", fileName)

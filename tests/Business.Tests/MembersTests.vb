@@ -189,5 +189,13 @@ Public Class MembersTests
         Dim nobody = Browser.UniqueName("nobody")
         Assert.Equal("false", Service(b, "UnLockUser", nobody))
         Assert.Equal("false", Service(b, "DeleteUser", nobody))
+        Dim other = New Browser().Register("kept")
+        Browser.Sql("aspnetdb.sqlite", "UPDATE Users SET IsLockedOut = 1 WHERE Username = @p0", other)
+        For Each caller In {b, New Browser()}
+            Assert.Equal("false", Service(caller, "UnLockUser", other))
+            Assert.Equal("false", Service(caller, "DeleteUser", other))
+        Next
+        Assert.Equal(1L, Browser.Sql("aspnetdb.sqlite", "SELECT IsLockedOut FROM Users WHERE Username = @p0", other))
+        Assert.Equal(1L, Browser.Sql("ShiTi.db", "SELECT COUNT(*) FROM [user] WHERE [姓名] = @p0", other))
     End Sub
 End Class

@@ -119,6 +119,7 @@ Public Class NewsLinksTests
         Assert.Contains("SiteLinkWindow.ShowAtElement", html)
         ' The script run when the popup closes posts the page back with this target.
         Dim close = Regex.Match(html, "CloseUp:function\(s, e\) \{[^}]*__doPostBack\('([^']*)'").Groups(1).Value
+        Assert.DoesNotContain("<%", close)
         Dim row = Function(h As String) Regex.Match(h, "data-vi=""(\d+)"" data-k=""" & Browser.Sql("ShiTi.db", "SELECT ID FROM SiteLink WHERE [显示文本] LIKE @p0", tag & "%").ToString() & """").Groups(1).Value
         Dim list = Function(h As String) Regex.Matches(h, "<li><a target=""_blank"" href=""([^""]*)"">(" & tag & "[^<]*)</a></li>").Select(Function(m) m.Groups(2).Value & " " & m.Groups(1).Value).ToArray()
         Try

@@ -18,7 +18,7 @@ Public Class ShellTests
         Dim tag = Browser.UniqueName("w2h")
         Browser.Sql("ShiTi.db", "INSERT INTO SiteNews (NewsTitle, NewsContent, AddDate) VALUES (@p0, '<p>正文</p>', '2999-01-01 00:00:00')", tag)
         Dim userId = Browser.Sql("ShiTi.db", "INSERT INTO [user] ([姓名], [职务], [添加试题数], [上传文件数], [照片]) VALUES (@p0, '教师', 2000000000, 7, @p1); SELECT last_insert_rowid()", tag, Convert.FromBase64String(Png1x1))
-        Dim fileId = Browser.Sql("ShiTi.db", "INSERT INTO [file] ([上传者], [类别], [文件名], [下载次数]) VALUES (@p0, '默认分类', @p0, 2000000000); SELECT last_insert_rowid()", tag)
+        Dim fileId = Browser.Sql("ShiTi.db", "INSERT INTO [file] ([上传者], [类别], [文件名], [下载次数]) VALUES (@p0, '默认分类', @p0 || '<i>', 2000000000); SELECT last_insert_rowid()", tag)
         Browser.Sql("ShiTi.db", "INSERT INTO SiteLink ([显示文本], [链结]) VALUES (@p0, 'http://example.com/w2')", tag)
         Try
             Dim b = Browser.LoggedIn(AdminName.Value)   ' an administrator's home page is never served from the output cache
@@ -26,13 +26,13 @@ Public Class ShellTests
             Assert.Contains("<h2>" & tag & "</h2>", html)
             Assert.Contains("<p>正文</p>", html)
             Assert.Matches("GetHeadPic\.aspx\?id=" & userId.ToString() & "'[\s\S]*?" & tag & "[\s\S]*?教师[\s\S]*?2000000000[\s\S]*?7\s*</td>", html)
-            Assert.Contains("downloadfiles.aspx?id=" & fileId.ToString() & """>" & tag & "</a>", html)
+            Assert.Contains("downloadfiles.aspx?id=" & fileId.ToString() & """>" & tag & "&lt;i&gt;</a>", html)
             Assert.Contains("<li><a target=""_blank"" href=""http://example.com/w2"">" & tag & "</a></li>", html)
             Dim pic = b.GetBytes("GetHeadPic.aspx?id=" & userId.ToString())
             Assert.Equal("image/jpeg", pic.Content.Headers.ContentType.MediaType)
             Assert.True(pic.Content.ReadAsByteArrayAsync().Result.Length > 0)
         Finally
-            Browser.Sql("ShiTi.db", "DELETE FROM SiteNews WHERE NewsTitle = @p0; DELETE FROM [user] WHERE [姓名] = @p0; DELETE FROM [file] WHERE [文件名] = @p0; DELETE FROM SiteLink WHERE [显示文本] = @p0", tag)
+            Browser.Sql("ShiTi.db", "DELETE FROM SiteNews WHERE NewsTitle = @p0; DELETE FROM [user] WHERE [姓名] = @p0; DELETE FROM [file] WHERE [上传者] = @p0; DELETE FROM SiteLink WHERE [显示文本] = @p0", tag)
         End Try
     End Sub
 

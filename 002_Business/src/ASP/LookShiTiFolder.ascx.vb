@@ -72,9 +72,9 @@ Namespace Global.ASP
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As GridViewDataItemTemplateContainer = CType(CObj(literal.BindingContainer), GridViewDataItemTemplateContainer)
             ' The same adder value is written twice: first as the script argument, then as the
-            ' link text.
-            literal.SetDataBoundString(0, Convert.ToString(Me.Eval("添加者"), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(1, Convert.ToString(Me.Eval("添加者"), CultureInfo.CurrentCulture))
+            ' link text, each escaped for where it stands.
+            literal.SetDataBoundString(0, HttpUtility.HtmlEncode(Convert.ToString(Me.Eval("添加者"), CultureInfo.CurrentCulture).Replace("\", "\\").Replace("'", "\'")))
+            literal.SetDataBoundString(1, HttpUtility.HtmlEncode(Convert.ToString(Me.Eval("添加者"), CultureInfo.CurrentCulture)))
         End Sub
 
         Private Sub __BuildControl__control7(ByVal __ctrl As Control)

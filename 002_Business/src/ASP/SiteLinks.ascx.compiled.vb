@@ -257,9 +257,9 @@ Namespace Global.ASP
         End Sub
 
         Private Sub __BuildControl__control26(ByVal __ctrl As DevExpress.Web.ASPxPopupControl.PopupControlClientSideEvents)
-            ' Closing the popup calls __doPostBack, so the page makes a round trip after grid
-            ' edits and the list below can show the changed rows.
-            __ctrl.CloseUp = "function(s, e) {" & vbCrLf & vbTab & " //window.location.reload();" & vbCrLf & vbTab & " __doPostBack('<%=Repeater1.ClientID %>','');" & vbCrLf & "}"
+            ' Closing the popup calls __doPostBack with no target, so the page makes a round trip
+            ' after grid edits and Page_Load rebinds the list below to show the changed rows.
+            __ctrl.CloseUp = "function(s, e) {" & vbCrLf & vbTab & " //window.location.reload();" & vbCrLf & vbTab & " __doPostBack('','');" & vbCrLf & "}"
         End Sub
 
         Private Function __BuildControlASPxPopupControl1() As DevExpress.Web.ASPxPopupControl.ASPxPopupControl

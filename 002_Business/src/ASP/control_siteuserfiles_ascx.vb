@@ -51,7 +51,7 @@ Namespace Global.ASP
             ' Eval reads the current repeater item, and the ID becomes the id query value of the
             ' download link.
             literal.SetDataBoundString(0, Convert.ToString(Me.Eval("ID"), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(1, Convert.ToString(Me.Eval("文件名"), CultureInfo.CurrentCulture))
+            literal.SetDataBoundString(1, HttpUtility.HtmlEncode(Convert.ToString(Me.Eval("文件名"), CultureInfo.CurrentCulture)))
             literal.SetDataBoundString(2, Convert.ToString(Me.Eval("下载次数"), CultureInfo.CurrentCulture))
         End Sub
 
