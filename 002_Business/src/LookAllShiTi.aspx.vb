@@ -43,8 +43,7 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/admin/LookAllShiTi.aspx"
             If Not initialized Then
-                ' The bound 15 gives sixteen paths, 0 to 15, covering the page, the master and
-                ' each user control it loads, with their code files. A change to any of them makes
+                ' The paths cover the page, the master and each user control it loads, with their code files. A change to any of them makes
                 ' ASP.NET rebuild the page.
                 Dim dependencies(15) As String
                 dependencies(0) = "~/Control/ShowUserInfo.ascx.cs"

@@ -44,7 +44,6 @@ Namespace Global.ASP
                 ' Read once and kept in a shared field, and FrameworkInitialize points every
                 ' instance at it.
                 stringResource = Me.ReadStringResource()
-                ' The bound 7 gives eight paths, 0 to 7.
                 Dim dependencies(7) As String
                 dependencies(0) = "~/admin/SetShiTiInfo.aspx"
                 dependencies(1) = "~/Control/UserStatus.ascx"

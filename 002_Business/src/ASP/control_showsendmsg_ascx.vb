@@ -35,7 +35,6 @@ Namespace Global.ASP
 
         Private Sub __BuildControlTree(ByVal ctrl As control_showsendmsg_ascx)
             Dim parser As System.Web.UI.IParserAccessor = ctrl
-            ' These numbers locate the leading markup within the string resource.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(34830, 369, False))
             Dim popup As DevExpress.Web.ASPxPopupControl.ASPxPopupControl = __BuildControlASPxPopupControl2()
             parser.AddParsedSubObject(popup)

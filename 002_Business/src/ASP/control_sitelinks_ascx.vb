@@ -41,7 +41,7 @@ Namespace Global.ASP
             ctrl.Direction = ContentDirection.RightToLeft
             ctrl.HorizontalAlign = HorizontalAlign.Right
             Dim parser As IParserAccessor = ctrl
-            ' SiteLinkWindow is the client name set at 322. Renaming either one alone leaves the
+            ' SiteLinkWindow is the popup's ClientInstanceName. Renaming either one alone leaves the
             ' edit link calling an undefined object.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "               <a href=""javascript:void(0)"" onclick=""SiteLinkWindow.ShowAtElement(this)""> 编辑"))
             Dim editImage As Image = __BuildControlImage1()
@@ -73,7 +73,7 @@ Namespace Global.ASP
             Dim Container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' The URL sits inside a quoted href attribute, so it gets attribute encoding. The text
             ' is element content, so it gets HTML encoding. Both field names must match the
-            ' columns selected at 338.
+            ' columns selected by SqlDataSource1.
             target.SetDataBoundString(0, System.Web.HttpUtility.HtmlAttributeEncode(Convert.ToString(Me.Eval("链结"), Globalization.CultureInfo.CurrentCulture)))
             target.SetDataBoundString(1, System.Web.HttpUtility.HtmlEncode(Convert.ToString(Me.Eval("显示文本"), Globalization.CultureInfo.CurrentCulture)))
         End Sub
@@ -96,7 +96,7 @@ Namespace Global.ASP
             ctrl.ItemTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control3))
             ctrl.FooterTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control5))
             ctrl.ID = "Repeater1"
-            ' The repeater finds its source by ID string, so this must equal the ID set at 337. It
+            ' The repeater finds its source by ID string, so this must equal SqlDataSource1's ID. It
             ' binds to the read-only list source, not the grid's editable one.
             ctrl.DataSourceID = "SqlDataSource1"
             Return ctrl
@@ -144,7 +144,7 @@ Namespace Global.ASP
 
         Private Sub __BuildControl__control14(ByVal __ctrl As DevExpress.Web.ASPxGridView.GridColumnEditFormSettings)
             ' ID is read-only and also hidden in the edit form. Its value comes from the database,
-            ' and the grid tracks it through KeyFieldName at 292.
+            ' and the grid tracks it through the grid's KeyFieldName.
             __ctrl.Visible = DevExpress.Web.ASPxClasses.DefaultBoolean.False
         End Sub
 
@@ -233,8 +233,8 @@ Namespace Global.ASP
             ctrl.ID = "ASPxGridView1"
             ctrl.AutoGenerateColumns = False
             ctrl.DataSourceID = "SqlDataSource2"
-            ' Update and delete pass this key as @ID. The column must be present in the select at
-            ' 413, and its values must convert to the Int32 type declared at 347 and 373.
+            ' Update and delete pass this key as @ID. The column must be present in SqlDataSource2's
+            ' select, and its values must convert to the Int32 type of its ID parameters.
             ctrl.KeyFieldName = "ID"
             ctrl.Width = New Unit(100.0R, UnitType.Percentage)
             __BuildControl__control8(ctrl.SettingsText)
@@ -328,7 +328,7 @@ Namespace Global.ASP
         End Function
 
         ''' <summary>
-        ''' These parameter names match the @ placeholders at 414. ID is typed Int32, so a key that
+        ''' These parameter names match the @ placeholders of SqlDataSource2's UPDATE. ID is typed Int32, so a key that
         ''' cannot convert fails before the UPDATE runs.
         ''' </summary>
         Private Sub __BuildControl__control29(ByVal __ctrl As ParameterCollection)

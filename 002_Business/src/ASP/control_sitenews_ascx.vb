@@ -107,7 +107,7 @@ Namespace Global.ASP
         End Sub
 
         ''' <summary>
-        ''' Renders one repeater item by child index, so the add order at 572-579 must not change: 0
+        ''' Renders one repeater item by child index, so the add order in __BuildControl__control2 must not change: 0
         ''' is the title and content, 1 is the edit link, 2 is the delete button. Non-admins get
         ''' only index 0. All three are still built and data-bound for every item.
         ''' </summary>
@@ -116,7 +116,7 @@ Namespace Global.ASP
             If IsAdmin() Then
                 parameterContainer.Controls(1).RenderControl(__w)
                 parameterContainer.Controls(2).RenderControl(__w)
-                ' This closes the right-aligned div opened by the static text at 541. It is
+                ' This closes the right-aligned div opened by the first static string of __BuildControl__control4. It is
                 ' written only in the admin branch, where that div was also opened, so the markup
                 ' stays balanced either way.
                 __w.Write("&nbsp;" & vbCrLf & "        </div>" & vbCrLf & "        ")

@@ -26,7 +26,6 @@ Public Class findpsd_aspx
         ' both are filled.
         If Not findpsd_aspx.__initialized Then
             findpsd_aspx.__stringResource = Me.ReadStringResource()
-            ' Bound 5 gives six slots, indexes 0 through 5. Adding a file means raising the bound.
             Dim dependencies(5) As String
             dependencies(0) = "~/FindPsd.aspx"
             dependencies(1) = "~/Control/UserStatus.ascx"
@@ -186,9 +185,6 @@ Public Class findpsd_aspx
         Dim ctrl As New WizardStep()
         ctrl.Title = "Step 1"
         Dim parser As IParserAccessor = ctrl
-        ' Takes 842 characters of markup starting at offset 20235 in the string resource. The next
-        ' chunk begins at 21077 (20235 + 842), so these offsets run back to back and must stay in
-        ' step with the resource.
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(20235, 842, False))
         Dim userNameBox As DevExpress.Web.ASPxEditors.ASPxTextBox = Me.__BuildControlASPxTextBox_UserName()
         parser.AddParsedSubObject(userNameBox)
@@ -196,7 +192,6 @@ Public Class findpsd_aspx
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    &nbsp;" & vbCrLf & "                                </td>" & vbCrLf & "                                <td align=""left"" colspan=""1"" style=""width: 1px; height: 21px"">" & vbCrLf & "                                    "))
         Dim errorLabel As DevExpress.Web.ASPxEditors.ASPxLabel = Me.__BuildControlASPxLabel_Step1ErrorMsg()
         parser.AddParsedSubObject(errorLabel)
-        ' 21077 + 455 = 21532, which is where step 2's first chunk starts.
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(21077, 455, True))
         Return ctrl
     End Function
@@ -254,8 +249,6 @@ Public Class findpsd_aspx
         Dim ctrl As New WizardStep()
         ctrl.Title = "Step 2"
         Dim parser As IParserAccessor = ctrl
-        ' Chunks run 21532 + 803 = 22335, 22335 + 368 = 22703, and 22703 + 368 = 23071, the start
-        ' of step 3.
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(21532, 803, False))
         Dim userNameLabel As DevExpress.Web.ASPxEditors.ASPxLabel = Me.__BuildControlASPxLabel_UserName()
         parser.AddParsedSubObject(userNameLabel)
@@ -329,7 +322,6 @@ Public Class findpsd_aspx
         Dim ctrl As New WizardStep()
         ctrl.Title = "Step3"
         Dim parser As IParserAccessor = ctrl
-        ' 23071 + 510 = 23581, the offset of the chunk between the two password boxes.
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(23071, 510, False))
         Dim psdBox As DevExpress.Web.ASPxEditors.ASPxTextBox = Me.__BuildControlASPxTextBox_Psd()
         parser.AddParsedSubObject(psdBox)

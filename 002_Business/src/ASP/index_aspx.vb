@@ -25,7 +25,6 @@ Namespace Global.ASP
             Me.AppRelativeVirtualPath = "~/index.aspx"
             If Not __initialized Then
                 __stringResource = Me.ReadStringResource()
-                ' Bound 13 gives 14 slots, 0 to 13. Adding a dependency needs a larger bound.
                 Dim dependencies(13) As String
                 dependencies(0) = "~/Control/SiteLinks.ascx.cs"
                 dependencies(1) = "~/index.aspx.cs"

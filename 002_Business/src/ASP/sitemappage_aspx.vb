@@ -21,8 +21,6 @@ Namespace Global.ASP
             Me.AppRelativeVirtualPath = "~/SiteMapPage.aspx"
             If Not __initialized Then
                 __stringResource = Me.ReadStringResource()
-                ' Dim dependencies(5) holds six paths, indexes 0 to 5, so adding a file means
-                ' raising the bound.
                 Dim dependencies(5) As String
                 dependencies(0) = "~/SiteMapPage.aspx"
                 dependencies(1) = "~/Control/UserStatus.ascx"
@@ -33,7 +31,7 @@ Namespace Global.ASP
                 __fileDependencies = GetWrappedFileDependencies(dependencies)
                 __initialized = True
             End If
-            ' A rendered copy is served for up to 1000 seconds, about 16.7 minutes, before the
+            ' A rendered copy is served for up to 1000 seconds before the
             ' page runs again.
             If __outputCacheSettings Is Nothing Then
                 Dim cacheSettings As New System.Web.UI.OutputCacheParameters()

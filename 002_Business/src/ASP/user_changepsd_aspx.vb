@@ -24,8 +24,6 @@ Namespace Global.ASP
             ' type, not once per request.
             If Not pageInitialized Then
                 pageStringResource = Me.ReadStringResource()
-                ' Upper bound 5 gives six entries, indices 0 to 5. Adding a file means raising the
-                ' bound.
                 Dim dependencies(5) As String
                 dependencies(0) = "~/user/ChangePsd.aspx"
                 dependencies(1) = "~/Control/UserStatus.ascx"
@@ -300,8 +298,7 @@ Namespace Global.ASP
         End Function
 
         ''' <summary>
-        ''' Static HTML comes from the page string resource in consecutive chunks. For example,
-        ''' 11268 + 335 = 11603, the next offset, then 11603 + 472 = 12075, and 12075 + 496 = 12571.
+        ''' Static HTML comes from the page string resource in consecutive chunks.
         ''' Moving a control changes which chunk precedes it.
         ''' </summary>
         Private Function BuildControlPanel1() As System.Web.UI.WebControls.Panel

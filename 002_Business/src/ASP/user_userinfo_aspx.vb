@@ -17,7 +17,6 @@ Namespace Global.ASP
             Me.AppRelativeVirtualPath = "~/user/UserInfo.aspx"
             If Not pageInitialized Then
                 pageStringResource = Me.ReadStringResource()
-                ' Upper bound 9 gives ten entries, indices 0 to 9.
                 Dim dependencies(9) As String
                 dependencies(0) = "~/Control/UserStatus.ascx.vb"
                 dependencies(1) = "~/Control/LookUserInfo.ascx.vb"
@@ -123,8 +122,7 @@ Namespace Global.ASP
 
         Private Sub BuildControlContent1(ByVal container As Control)
             Dim parser As IParserAccessor = container
-            ' The chunk spans resource offsets 7351 to 7718 (7351 + 367). The literal after the
-            ' tab control closes the td, tr and table elements it opens.
+            ' The literal after the tab control closes the td, tr and table elements it opens.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(7351, 367, True))
             Dim pageControl As DevExpress.Web.ASPxTabControl.ASPxPageControl = BuildControlASPxPageControl1()
             parser.AddParsedSubObject(pageControl)
