@@ -24,33 +24,33 @@ Public Class user_DownLoadFiles
         If String.IsNullOrEmpty(Request("id")) Then
             Exit Sub
         End If
-        Dim path As String = Request("id")
-        Dim fname As String = GetFileName(path)
+        Dim fileId As String = Request("id")
+        Dim fname As String = GetFileName(fileId)
         If String.IsNullOrEmpty(fname) Then
 
             Exit Sub
         End If
         AddDownLoadFileCount(Membership.GetUser.UserName)
 
-        AddFileDownLoadCount(path)
+        AddFileDownLoadCount(fileId)
 
-        Dim file As Byte() = GetFile(path)
+        Dim file As Byte() = GetFile(fileId)
 
         Response.Clear()
 
         Response.AddHeader("Content-Disposition", "attachment; filename=" & System.Web.HttpUtility.UrlEncode(fname.TrimEnd))
         Response.AddHeader("Content-Length", file.Length.ToString())
 
-        Response.ContentType = checktype(fname).Trim()
+        Response.ContentType = GetContentType(fname).Trim()
         Response.BinaryWrite(file)
         Response.End()
     End Sub
-    Private Function checktype(ByVal filename As String) As String
+    Private Function GetContentType(ByVal filename As String) As String
         filename = filename.TrimEnd()
         ' A name without a dot is taken whole and matches none of the extensions below.
-        Dim strtype As String = filename.Substring(Math.Max(filename.LastIndexOf("."), 0))
-        strtype = strtype.Trim.ToLower() & " "
-        Select Case strtype
+        Dim extension As String = filename.Substring(Math.Max(filename.LastIndexOf("."), 0))
+        extension = extension.Trim.ToLower() & " "
+        Select Case extension
 
             Case ".asf "
                 Return "video/x-ms-asf "

@@ -90,14 +90,14 @@ Partial Public Class FindPsd
                 e.Cancel = True
                 Return
             End If
-            Dim bol As Boolean = False
+            Dim passwordChanged As Boolean = False
             Try
                 Dim sUser As String = ASPxTextBox_UserName.Text.TrimEnd
                 Dim sAnswer As String = ASPxTextBox_Answer.Text.TrimEnd
                 Dim sNewPsd As String = ASPxTextBox_Psd.Text.TrimEnd
                 ' ResetPassword returns a new generated password. That value serves as the old
                 ' password that ChangePassword needs.
-                bol = Membership.GetUser(sUser).ChangePassword(Membership.GetUser(sUser).ResetPassword(sAnswer), sNewPsd)
+                passwordChanged = Membership.GetUser(sUser).ChangePassword(Membership.GetUser(sUser).ResetPassword(sAnswer), sNewPsd)
 
             Catch ex As Exception
                 ASPxLabel_Step3ErrorMsg.Visible = True
@@ -105,7 +105,7 @@ Partial Public Class FindPsd
                 e.Cancel = True
             Finally
                 ' The step is accepted only when ChangePassword returned True.
-                If bol = True Then
+                If passwordChanged = True Then
                     e.Cancel = False
                     ASPxLabel_Step3ErrorMsg.Visible = False
                 End If

@@ -16,10 +16,10 @@ Partial Public Class user_GetDoc
             Throw New Exception("非法获取文档！")
         End If
 
-        Dim strFile As String = "问题"
+        Dim columnName As String = "问题"
 
         If curFlage = "answer" Then
-            strFile = "答案"
+            columnName = "答案"
         End If
 
         '用Connection对象进行连接
@@ -28,7 +28,7 @@ Partial Public Class user_GetDoc
             ' 创建并打开数据库连接
             Dim sqlConn As New SqlConnection(ConfigurationManager.ConnectionStrings("ShiTiConnectionString").ConnectionString)
             '用DataReader读取文件
-            Dim sqlCmd As New SqlCommand("Select " & strFile & " from shiti where ID=" + id.ToString(), sqlConn)
+            Dim sqlCmd As New SqlCommand("Select " & columnName & " from shiti where ID=" + id.ToString(), sqlConn)
             sqlConn.Open()
             Dim dataReader As SqlDataReader = sqlCmd.ExecuteReader()
             If dataReader.Read() AndAlso Not dataReader.IsDBNull(0) Then

@@ -49,8 +49,8 @@ Partial Public Class GetHeadPic
             ' The stream must stay open while the bitmap exists, because GDI+ may read from it
             ' lazily. That is why the stream is disposed outermost.
             Using ms As New System.IO.MemoryStream(image)
-                Using tsb As System.Drawing.Bitmap = System.Drawing.Image.FromStream(ms)
-                    tsb.Save(Me.Response.OutputStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Using bitmap As System.Drawing.Bitmap = System.Drawing.Image.FromStream(ms)
+                    bitmap.Save(Me.Response.OutputStream, System.Drawing.Imaging.ImageFormat.Jpeg)
                 End Using
             End Using
         Else

@@ -17,8 +17,8 @@ Partial Class user_GetUserImage
         If (Not imageBytes Is Nothing) Then
             Response.ContentType = "image/jpeg"
             Using stream As New MemoryStream(imageBytes)
-                Using maxWidth As Bitmap = CType(Image.FromStream(stream), Bitmap)
-                    maxWidth.Save(Response.OutputStream, Imaging.ImageFormat.Jpeg)
+                Using bitmap As Bitmap = CType(Image.FromStream(stream), Bitmap)
+                    bitmap.Save(Response.OutputStream, Imaging.ImageFormat.Jpeg)
                 End Using
             End Using
         Else

@@ -29,15 +29,15 @@ Partial Public Class admin_LookAllUser
 
     Public Function GetDeleteUserLink(ByVal UserName As String) As String
 
-        Dim UnDeleteLink As String = String.Empty
+        Dim deleteLink As String = String.Empty
         ' Administrators get no delete link.
         If Roles.IsUserInRole(UserName.TrimEnd(), "admin") = False Then
-            UnDeleteLink = "<a href='javascript:void(0)' onclick=""DeleteUser('" & HttpUtility.HtmlEncode(JsEscape(UserName)) & "')""><IMG SRC='../img/del.gif' border='0' title='删除此用户'/></a>"
+            deleteLink = "<a href='javascript:void(0)' onclick=""DeleteUser('" & HttpUtility.HtmlEncode(JsEscape(UserName)) & "')""><IMG SRC='../img/del.gif' border='0' title='删除此用户'/></a>"
         Else
-            UnDeleteLink = " "
+            deleteLink = " "
         End If
 
-        Return UnDeleteLink
+        Return deleteLink
 
     End Function
 

@@ -7,8 +7,8 @@ Partial Public Class user_LookShiTi
 
         If Page.IsPostBack = False Then
 
-            Dim activePage As DevExpress.Web.ASPxTabControl.ASPxPageControl = CType(Master.FindControl("ASPxPageControl1"), DevExpress.Web.ASPxTabControl.ASPxPageControl)
-            activePage.ActiveTabIndex = 2
+            Dim pageControl As DevExpress.Web.ASPxTabControl.ASPxPageControl = CType(Master.FindControl("ASPxPageControl1"), DevExpress.Web.ASPxTabControl.ASPxPageControl)
+            pageControl.ActiveTabIndex = 2
 
         End If
 

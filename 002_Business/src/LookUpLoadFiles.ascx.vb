@@ -24,21 +24,21 @@ Partial Class Control_LookUpLoadFiles
         ' Items are added only on first load and must persist across postbacks for the filter
         ' branch to read them.
         If Not Page.IsPostBack Then
-            Dim strList As ArrayList = Business.Files.GetGroupNameList()
-            For i As Integer = 0 To strList.Count - 1
-                ASPxComboBox1.Items.Add(strList(i).ToString, strList(i))
+            Dim groupNames As ArrayList = Business.Files.GetGroupNameList()
+            For i As Integer = 0 To groupNames.Count - 1
+                ASPxComboBox1.Items.Add(groupNames(i).ToString, groupNames(i))
             Next
 
             Dim Users As MembershipUserCollection = Membership.GetAllUsers
             ' With zero users the upper bound is -1, giving an empty array, so the loop adds
             ' nothing.
-            Dim objUsers(Users.Count - 1) As MembershipUser
-            Users.CopyTo(objUsers, 0)
+            Dim userArray(Users.Count - 1) As MembershipUser
+            Users.CopyTo(userArray, 0)
 
-            Dim s As String = String.Empty
-            For i As Integer = 0 To objUsers.Length - 1
-                s = objUsers(i).UserName
-                ASPxComboBox_user.Items.Add(s, s)
+            Dim userName As String = String.Empty
+            For i As Integer = 0 To userArray.Length - 1
+                userName = userArray(i).UserName
+                ASPxComboBox_user.Items.Add(userName, userName)
             Next
 
 

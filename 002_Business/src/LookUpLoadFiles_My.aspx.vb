@@ -6,8 +6,8 @@ Public Class user_LookUpLoadFiles_My
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         If (Not Page.IsPostBack) Then
-            Dim f As DevExpress.Web.ASPxTabControl.ASPxPageControl = Master.FindControl("ASPxPageControl1")
-            f.ActiveTabIndex = 3
+            Dim pageControl As DevExpress.Web.ASPxTabControl.ASPxPageControl = Master.FindControl("ASPxPageControl1")
+            pageControl.ActiveTabIndex = 3
         End If
 
     End Sub

@@ -7,9 +7,9 @@ Partial Class user_LookUserMsg
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         If (Page.IsPostBack = False) Then
-            Dim page_main As ASPxPageControl
-            page_main = Master.FindControl("ASPxPageControl1")
-            page_main.ActiveTabIndex = 1
+            Dim pageControl As ASPxPageControl
+            pageControl = Master.FindControl("ASPxPageControl1")
+            pageControl.ActiveTabIndex = 1
             SqlDataSource1.SelectParameters("姓名").DefaultValue = Membership.GetUser().UserName
 
         End If

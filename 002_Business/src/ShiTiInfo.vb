@@ -35,7 +35,7 @@ Public Module ShiTiInfo
     ''' <summary>
     ''' 难度的级数。
     ''' </summary>
-    Public Function GetNaDuLevel(ByVal page As Page) As Integer
+    Public Function GetNanDuLevel(ByVal page As Page) As Integer
         Return CInt(Info(page).GetNodeInnerText("nodes/nandu/level"))
     End Function
 

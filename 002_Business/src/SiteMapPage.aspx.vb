@@ -13,9 +13,9 @@ Partial Public Class SiteMapPage
     Protected Sub Page_Load(sender As Object, e As System.EventArgs)
         If Not Page.IsPostBack Then
             ' If the master lacks ASPxPageControl1, this is Nothing and the next line throws.
-            Dim thisasp As DevExpress.Web.ASPxTabControl.ASPxPageControl = CType(Me.Master.FindControl("ASPxPageControl1"), DevExpress.Web.ASPxTabControl.ASPxPageControl)
+            Dim pageControl As DevExpress.Web.ASPxTabControl.ASPxPageControl = CType(Me.Master.FindControl("ASPxPageControl1"), DevExpress.Web.ASPxTabControl.ASPxPageControl)
             ' Zero-based, so 4 selects the fifth tab.
-            thisasp.ActiveTabIndex = 4
+            pageControl.ActiveTabIndex = 4
         End If
     End Sub
 

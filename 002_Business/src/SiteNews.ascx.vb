@@ -38,13 +38,12 @@ Partial Public Class Control_SiteNews
         ' Page numbers here start at 1, while PagedDataSource counts from 0, so page 1 becomes
         ' index 0.
         If pageIndex < 1 Then pageIndex = 1
-        Dim News As New ShiTiBLL.SiteNewsBLL
-        Dim d_table As DataTable = News.GetTableByDateDesc
+        Dim newsBll As New ShiTiBLL.SiteNewsBLL
+        Dim d_table As DataTable = newsBll.GetTableByDateDesc
         pds = New PagedDataSource
         pds.DataSource = d_table.DefaultView
         pds.CurrentPageIndex = pageIndex - 1
         pds.AllowPaging = True
-        ' Five items per page, so 12 news rows give 3 pages.
         pds.PageSize = 5
         ' After a delete the page asked for may lie past the last one: show the last one then.
         If pds.CurrentPageIndex >= pds.PageCount Then pds.CurrentPageIndex = Math.Max(pds.PageCount - 1, 0)
@@ -68,15 +67,15 @@ Partial Public Class Control_SiteNews
     End Sub
     Protected Sub DeleteItem(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim LinkButton1 As LinkButton = DirectCast(sender, LinkButton)
+        Dim deleteButton As LinkButton = DirectCast(sender, LinkButton)
 
 
-        Dim Product_ID As String = LinkButton1.CommandArgument
+        Dim newsId As String = deleteButton.CommandArgument
 
 
-        Dim News As New ShiTiBLL.SiteNewsBLL
+        Dim newsBll As New ShiTiBLL.SiteNewsBLL
 
-        If (News.Delete(Convert.ToInt32(Product_ID))) Then
+        If (newsBll.Delete(Convert.ToInt32(newsId))) Then
             ' Rebind the current page so the deleted item drops out of the list.
             SetRepeaterPageIndex(ASPxPager1.PageIndex + 1)
         Else

@@ -15,8 +15,8 @@ Partial Public Class user_UpLoadFile
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         If Page.IsPostBack = False Then
-            Dim activePage As DevExpress.Web.ASPxTabControl.ASPxPageControl = CType(Master.FindControl("ASPxPageControl1"), DevExpress.Web.ASPxTabControl.ASPxPageControl)
-            activePage.ActiveTabIndex = 3
+            Dim pageControl As DevExpress.Web.ASPxTabControl.ASPxPageControl = CType(Master.FindControl("ASPxPageControl1"), DevExpress.Web.ASPxTabControl.ASPxPageControl)
+            pageControl.ActiveTabIndex = 3
         End If
 
         If Request.Files.Count > 0 Then
@@ -36,7 +36,7 @@ Partial Public Class user_UpLoadFile
 
             st.Read(myData, 0, nFileLen)
 
-            If Files.AddFile(Membership.GetUser.UserName, Request("group"), Request.Files(0).FileName, Request("fileinfo"), myData) Then
+            If Files.AddFile(Membership.GetUser.UserName, Request("group"), myFile.FileName, Request("fileinfo"), myData) Then
                 UserInfoClass.AddUpLoadFilesCount(Membership.GetUser.UserName)
                 Response.Write("上传成功！")
             Else

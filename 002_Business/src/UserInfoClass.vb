@@ -160,7 +160,7 @@ Public Module UserInfoClass
     ''' <summary>
     ''' 获取用户头像
     ''' </summary>
-    Public Function GetUserImage(ByVal index As String, ByVal bIsID As Boolean) As Byte()
+    Public Function GetUserImage(ByVal idOrName As String, ByVal bIsID As Boolean) As Byte()
         Dim connection As SqlConnection = Nothing
         GetUserImage = Nothing
         Try
@@ -174,7 +174,7 @@ Public Module UserInfoClass
             End If
             Dim cmd As New SqlCommand(strSql, connection)
             cmd.Parameters.Add("@index", SqlDbType.NVarChar)
-            cmd.Parameters("@index").Value = index.Trim()
+            cmd.Parameters("@index").Value = idOrName.Trim()
             Dim dr As SqlDataReader = cmd.ExecuteReader()
             If dr.Read() AndAlso Not dr.IsDBNull(0) Then
                 GetUserImage = CType(dr.GetValue(0), Byte())

@@ -23,8 +23,8 @@ Public Class WebService
         If String.IsNullOrEmpty(username) Then
             Return False
         End If
-        Dim reslut As MembershipUserCollection = Membership.FindUsersByName(username.TrimEnd())
-        If reslut.Count = 0 Then
+        Dim users As MembershipUserCollection = Membership.FindUsersByName(username.TrimEnd())
+        If users.Count = 0 Then
             Return False
         Else
             Return True
@@ -36,8 +36,8 @@ Public Class WebService
         If String.IsNullOrEmpty(email) Then
             Return False
         End If
-        Dim strresult As String = Membership.GetUserNameByEmail(email.TrimEnd())
-        If String.IsNullOrEmpty(strresult) Then
+        Dim userName As String = Membership.GetUserNameByEmail(email.TrimEnd())
+        If String.IsNullOrEmpty(userName) Then
             Return False
         Else
             Return True
@@ -66,8 +66,8 @@ Public Class WebService
         If String.IsNullOrEmpty(username) OrElse Not Me.User.IsInRole("admin") Then
             Return False
         End If
-        Dim reslut As Boolean = UserInfoClass.DeleteUser(username.TrimEnd())
-        If reslut Then
+        Dim result As Boolean = UserInfoClass.DeleteUser(username.TrimEnd())
+        If result Then
             If Membership.DeleteUser(username.TrimEnd()) Then
                 Return True
             Else
@@ -80,16 +80,16 @@ Public Class WebService
 
     <WebMethod()> _
     Public Function UnLockUser(ByVal username As String) As Boolean
-        Dim reslut As Boolean = False
+        Dim result As Boolean = False
         If String.IsNullOrEmpty(username) OrElse Not Me.User.IsInRole("admin") Then
-            Return reslut
+            Return result
         End If
         Dim user As MembershipUser = Membership.GetUser(username.TrimEnd())
         If user Is Nothing Then
-            Return reslut
+            Return result
         End If
-        reslut = user.UnlockUser()
-        Return reslut
+        result = user.UnlockUser()
+        Return result
     End Function
 
 End Class

@@ -185,7 +185,7 @@ Namespace Global.ASP
             Return grid
         End Function
 
-        Private Shared Function __BuildParameter(ByVal name As String, ByVal type As TypeCode) As Parameter
+        Private Shared Function BuildParameter(ByVal name As String, ByVal type As TypeCode) As Parameter
             Dim param As New Parameter()
             param.Name = name
             param.Type = type
@@ -193,13 +193,13 @@ Namespace Global.ASP
         End Function
 
         ' The six file fields in the order of the insert and update column lists.
-        Private Shared Sub __BuildFileParameters(ByVal __ctrl As ParameterCollection)
-            __ctrl.Add(__BuildParameter("类别", TypeCode.String))
-            __ctrl.Add(__BuildParameter("文件名", TypeCode.String))
-            __ctrl.Add(__BuildParameter("描述", TypeCode.String))
-            __ctrl.Add(__BuildParameter("上传日期", TypeCode.DateTime))
-            __ctrl.Add(__BuildParameter("下载次数", TypeCode.Int32))
-            __ctrl.Add(__BuildParameter("上传者", TypeCode.String))
+        Private Shared Sub BuildFileParameters(ByVal parameters As ParameterCollection)
+            parameters.Add(BuildParameter("类别", TypeCode.String))
+            parameters.Add(BuildParameter("文件名", TypeCode.String))
+            parameters.Add(BuildParameter("描述", TypeCode.String))
+            parameters.Add(BuildParameter("上传日期", TypeCode.DateTime))
+            parameters.Add(BuildParameter("下载次数", TypeCode.Int32))
+            parameters.Add(BuildParameter("上传者", TypeCode.String))
         End Sub
 
         Private Function __BuildControlSqlDataSource1() As SqlDataSource
@@ -211,10 +211,10 @@ Namespace Global.ASP
             dataSource.SelectCommand = "SELECT [类别], [文件名], [描述], [上传日期], [下载次数], [ID], [上传者] FROM [file] ORDER BY [上传日期] DESC"
             dataSource.UpdateCommand = "UPDATE [file] SET [类别] = @类别, [文件名] = @文件名, [描述] = @描述, [上传日期] = @上传日期, [下载次数] = @下载次数, [上传者] = @上传者 WHERE [ID] = @ID"
             dataSource.SqlCacheDependency = "shiti:file"
-            dataSource.DeleteParameters.Add(__BuildParameter("ID", TypeCode.Int32))
-            __BuildFileParameters(dataSource.UpdateParameters)
-            dataSource.UpdateParameters.Add(__BuildParameter("ID", TypeCode.Int32))
-            __BuildFileParameters(dataSource.InsertParameters)
+            dataSource.DeleteParameters.Add(BuildParameter("ID", TypeCode.Int32))
+            BuildFileParameters(dataSource.UpdateParameters)
+            dataSource.UpdateParameters.Add(BuildParameter("ID", TypeCode.Int32))
+            BuildFileParameters(dataSource.InsertParameters)
             dataSource.ConnectionString = Convert.ToString(ConnectionStringsExpressionBuilder.GetConnectionString("ShiTiConnectionString"), CultureInfo.CurrentCulture)
             Return dataSource
         End Function
