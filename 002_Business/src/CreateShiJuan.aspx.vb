@@ -61,7 +61,7 @@ Partial Public Class CreateShiJuan
         End If
 
 
-        Table1.BorderWidth = CType(1, Integer)
+        Table1.BorderWidth = 1
 
 
         Dim strList As String = Me.HiddenField_idList.Value
@@ -189,16 +189,11 @@ Partial Public Class CreateShiJuan
 
 
     Private Function GetTextBoxValue(ByVal box As Control) As Object
-        Dim textBox As ASPxEditors.ASPxTextBox = CType(box, ASPxEditors.ASPxTextBox)
-
-        Return textBox.Value
+        Return CType(box, ASPxEditors.ASPxTextBox).Value
     End Function
 
     Private Function GetComboBoxValue(ByVal combo As Control) As Object
-
-        Dim Combo1 As ASPxComboBox = CType(combo, ASPxComboBox)
-
-        Return Combo1.Value
+        Return CType(combo, ASPxComboBox).Value
 
     End Function
 
@@ -235,8 +230,7 @@ Partial Public Class CreateShiJuan
         Dim user As MembershipUser = Membership.GetUser
 
         If user Is Nothing Then
-            Dim myScript As ClientScriptManager = Page.ClientScript
-            myScript.RegisterStartupScript(Me.GetType, "logion", "<script>alert('登录超时，请重新登录！');</script>")
+            Page.ClientScript.RegisterStartupScript(Me.GetType, "logion", "<script>alert('登录超时，请重新登录！');</script>")
             Return
         End If
 
@@ -323,7 +317,6 @@ Partial Public Class CreateShiJuan
     End Sub
 
     Protected Sub Wizard1_NextButtonClick(ByVal sender As Object, ByVal e As WizardNavigationEventArgs)
-        Dim index As Integer = e.CurrentStepIndex
 
     End Sub
 End Class

@@ -10,8 +10,7 @@ Partial Public Class user_GetUserInfo
 
         If Not String.IsNullOrEmpty(Request("name")) Then
 
-            Dim UserInfo As String = UserInfoClass.GetUserInfo(Server.UrlDecode(Request("name"))).ToString()
-            Response.Write(UserInfo)
+            Response.Write(UserInfoClass.GetUserInfo(Server.UrlDecode(Request("name"))).ToString())
 
         End If
 

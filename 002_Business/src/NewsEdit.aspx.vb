@@ -31,7 +31,7 @@ Partial Class admin_NewsEdit
 
                 ' The id must be an integer string, or Convert.ToInt32 throws FormatException.
                 Dim oNews As ShiTiBLL.SiteNews = oBll.GetOneSiteNews(Convert.ToInt32(id))
-                CType(Me.ASPxTextBox1, DevExpress.Web.ASPxEditors.ASPxTextEdit).Text = oNews.Title
+                Me.ASPxTextBox1.Text = oNews.Title
                 Me.HtmlEditor1.Text = oNews.Content
             End If
         End If
@@ -40,15 +40,15 @@ Partial Class admin_NewsEdit
     Protected Sub Button_Submit_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' Any value other than "Add", including a missing one, takes the update path.
         If CStr(Me.ViewState("Action")) = "Add" Then
-            Dim oSit As New ShiTiBLL.SiteNews
-            oSit.Title = CType(Me.ASPxTextBox1, DevExpress.Web.ASPxEditors.ASPxTextEdit).Text
-            oSit.Content = Me.HtmlEditor1.Text
+            Dim oNews As New ShiTiBLL.SiteNews
+            oNews.Title = Me.ASPxTextBox1.Text
+            oNews.Content = Me.HtmlEditor1.Text
 
             Dim oBll As New ShiTiBLL.SiteNewsBLL
-            If oBll.Insert(oSit) Then
+            If oBll.Insert(oNews) Then
                 ' After a successful insert, the form is refilled with prompt text and stays in
                 ' Add mode, so the next submit inserts another item.
-                CType(Me.ASPxTextBox1, DevExpress.Web.ASPxEditors.ASPxTextEdit).Text = "输入新的主题"
+                Me.ASPxTextBox1.Text = "输入新的主题"
                 Me.HtmlEditor1.Text = "输入新的内容"
 
                 ' Both branches share the key "msg", and only one registration runs per click.
@@ -57,13 +57,13 @@ Partial Class admin_NewsEdit
                 ClientScript.RegisterStartupScript(Me.GetType, "msg", "<script>alert('添加失败！');</script>")
             End If
         Else
-            Dim oSit As New ShiTiBLL.SiteNews
-            oSit.ID = Convert.ToInt32(Me.ViewState("id"))
-            oSit.Title = CType(Me.ASPxTextBox1, DevExpress.Web.ASPxEditors.ASPxTextEdit).Text
-            oSit.Content = Me.HtmlEditor1.Text
+            Dim oNews As New ShiTiBLL.SiteNews
+            oNews.ID = Convert.ToInt32(Me.ViewState("id"))
+            oNews.Title = Me.ASPxTextBox1.Text
+            oNews.Content = Me.HtmlEditor1.Text
 
             Dim oBll As New ShiTiBLL.SiteNewsBLL
-            If oBll.UpDate(oSit) Then
+            If oBll.UpDate(oNews) Then
                 ClientScript.RegisterStartupScript(Me.GetType, "msg", "<script>alert('更新成功！');</script>")
             Else
                 ClientScript.RegisterStartupScript(Me.GetType, "msg", "<script>alert('更新失败！');</script>")
@@ -176,8 +176,6 @@ Namespace Global.ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & vbCrLf & "    <div>" & vbCrLf & "        "))
             Dim scriptManager As ScriptManager = BuildControlScriptManager1()
             parser.AddParsedSubObject(scriptManager)
-            ' Markup is taken from the shared string resource by offset and length: characters 0
-            ' to 372 here, then 373 to 703 below (373 + 331 = 704 in all).
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 373, False))
             Dim textBox As DevExpress.Web.ASPxEditors.ASPxTextBox = BuildControlASPxTextBox1()
             parser.AddParsedSubObject(textBox)

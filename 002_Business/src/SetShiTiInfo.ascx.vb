@@ -51,17 +51,15 @@ Partial Class Control_SetShiTiInfo
         obj.SetNodeInnerText("nodes/fanweis/fanwei[@id=""4""]/title", ASPxTextBox_fanwei4_title.Text)
         ' Nothing reaches the file until Save; each button writes only its own section.
         obj.Save()
-        Dim ccm As ClientScriptManager = Page.ClientScript
         ' Every handler uses the key "ok", so at most one alert is registered per request.
-        ccm.RegisterStartupScript(Me.GetType, "ok", "<script>alert('保存成功！');</script>")
+        Page.ClientScript.RegisterStartupScript(Me.GetType, "ok", "<script>alert('保存成功！');</script>")
     End Sub
     Protected Sub Button_SaveNanDu_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim obj As XmlControl = New XmlControl(MapPath("~//App_Data//shitiInfo.xml"))
         obj.SetNodeInnerText("nodes/nandu/level", ASPxTextBox_nandu.Text)
         obj.SetNodeInnerText("nodes/nandu/title", ASPxMemo_nandu_title.Text)
         obj.Save()
-        Dim ccm As ClientScriptManager = Page.ClientScript
-        ccm.RegisterStartupScript(Me.GetType, "ok", "<script>alert('保存成功！');</script>")
+        Page.ClientScript.RegisterStartupScript(Me.GetType, "ok", "<script>alert('保存成功！');</script>")
     End Sub
     Protected Sub Button_tixing_add_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim val As String = ASPxTextBox_tixing.Text
@@ -94,7 +92,6 @@ Partial Class Control_SetShiTiInfo
         Next
         obj.SetNodeInnerText("nodes/tixings/title", ASPxMemo_tixing_title.Text)
         obj.Save()
-        Dim ccm As ClientScriptManager = Page.ClientScript
-        ccm.RegisterStartupScript(Me.GetType, "ok", "<script>alert('保存成功！');</script>")
+        Page.ClientScript.RegisterStartupScript(Me.GetType, "ok", "<script>alert('保存成功！');</script>")
     End Sub
 End Class

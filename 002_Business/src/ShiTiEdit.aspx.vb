@@ -51,9 +51,9 @@ Public Class user_ShiTiEdit
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim f As DevExpress.Web.ASPxTabControl.ASPxPageControl = Master.FindControl("ASPxPageControl1")
+        Dim pageControl As DevExpress.Web.ASPxTabControl.ASPxPageControl = Master.FindControl("ASPxPageControl1")
 
-        f.ActiveTabIndex = 2
+        pageControl.ActiveTabIndex = 2
         If (Not Page.IsPostBack) Then
             ASPxLabel_fanwei1.Text = ShiTiInfo.GetGroupName(Page, "范围1")
             ASPxLabel_fanwei1_title.Text = ShiTiInfo.GetGroupTitle(Page, "范围1")
@@ -71,8 +71,7 @@ Public Class user_ShiTiEdit
 
             ASPxLabel_nandu_title.Text = ShiTiInfo.GetGroupTitle(Page, "难度")
 
-            Dim v As DataView = ShiTiInfo.GetTiXingView(Page)
-            Dim t As DataTable = v.Table
+            Dim t As DataTable = ShiTiInfo.GetTiXingView(Page).Table
             Dim i As Integer
             For i = 0 To t.Rows.Count - 1
                 ASPxComboBox_tixing.Items.Add(t.Rows(i).Item(0).ToString)
@@ -82,7 +81,7 @@ Public Class user_ShiTiEdit
             End If
 
 
-            Dim nanduLevel As Integer = ShiTiInfo.GetNaDuLevel(Page)
+            Dim nanduLevel As Integer = ShiTiInfo.GetNanDuLevel(Page)
             For i = 1 To nanduLevel
                 ASPxComboBox_nandu.Items.Add(i.ToString)
             Next
@@ -195,17 +194,16 @@ Public Class user_ShiTiEdit
 
         Button_Submit.Attributes.Add("onclick", "return SaveAll();")
     End Sub
-    Private Sub FreshComboBox(ByVal combo As Object, ByVal colName As String, ByVal strFilter As String)
+    Private Sub FreshComboBox(ByVal combo As DevExpress.Web.ASPxEditors.ASPxComboBox, ByVal colName As String, ByVal strFilter As String)
         Try
             Dim s As New ShiTiClass
             Dim arr As ArrayList = s.GetDistinctCol(colName, strFilter)
             s.Close()
-            Dim d As DevExpress.Web.ASPxEditors.ASPxComboBox = combo
-            If d.Items.Count > 0 Then
-                d.Items.Clear()
+            If combo.Items.Count > 0 Then
+                combo.Items.Clear()
             End If
             For Each o As Object In arr
-                d.Items.Add(o.ToString)
+                combo.Items.Add(o.ToString)
             Next
 
         Catch ex As Exception

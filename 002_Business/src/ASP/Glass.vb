@@ -983,11 +983,10 @@ Public Class Glass
     ''' <summary>
     ''' The handler is a JavaScript function literal that runs in the browser after a group expands
     ''' or collapses. It calls a global MoveFooter, so every page using the MainMenu NavBar skin
-    ''' must define that function, or each expand and collapse raises a script error. The ChrW(13)
-    ''' &amp; ChrW(10) pairs only split the script text into lines.
+    ''' must define that function, or each expand and collapse raises a script error.
     ''' </summary>
     Private Sub __BuildControl__control93(ByVal __ctrl As DevExpress.Web.ASPxNavBar.NavBarClientSideEvents)
-        __ctrl.ExpandedChanged = "function(s, e) {" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "        MoveFooter();" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "    }"
+        __ctrl.ExpandedChanged = "function(s, e) {" & vbCrLf & "        MoveFooter();" & vbCrLf & "    }"
     End Sub
     
     ''' <summary>

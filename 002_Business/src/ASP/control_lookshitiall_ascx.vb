@@ -77,7 +77,7 @@ Public Class control_lookshitiall_ascx
 
     Public Sub __DataBind__control8(ByVal sender As Object, ByVal e As EventArgs)
         Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridViewDataItemTemplateContainer = CType(CObj(literal.BindingContainer), GridViewDataItemTemplateContainer)
+        Dim container As GridViewDataItemTemplateContainer = CType(literal.BindingContainer, GridViewDataItemTemplateContainer)
         ' The author name sits in a single-quoted JavaScript string inside a double-quoted HTML
         ' attribute, so it gets JavaScript escaping here and HTML escaping on the next line. A
         ' null or DBNull author becomes an empty string.
@@ -287,7 +287,7 @@ Public Class control_lookshitiall_ascx
 
     Public Sub __DataBind__control30(ByVal sender As Object, ByVal e As EventArgs)
         Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridViewDataItemTemplateContainer = CType(CObj(literal.BindingContainer), GridViewDataItemTemplateContainer)
+        Dim container As GridViewDataItemTemplateContainer = CType(literal.BindingContainer, GridViewDataItemTemplateContainer)
         ' KeyValue is the row's ID, because KeyFieldName is "ID".
         literal.SetDataBoundString(0, Convert.ToString(container.KeyValue, CultureInfo.CurrentCulture))
         ' Passes "True" or "False" depending on whether the current member added the row. The
@@ -334,7 +334,7 @@ Public Class control_lookshitiall_ascx
 
     Public Sub __DataBind__control35(ByVal sender As Object, ByVal e As EventArgs)
         Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridViewDataItemTemplateContainer = CType(CObj(literal.BindingContainer), GridViewDataItemTemplateContainer)
+        Dim container As GridViewDataItemTemplateContainer = CType(literal.BindingContainer, GridViewDataItemTemplateContainer)
         literal.SetDataBoundString(0, Convert.ToString(container.KeyValue, CultureInfo.CurrentCulture))
         ' Same owner flag as the question link: a signed-in user is required, and the comparison
         ' trims and is case-sensitive.

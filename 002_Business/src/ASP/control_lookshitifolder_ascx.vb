@@ -70,7 +70,7 @@ Namespace Global.ASP
 
         Public Sub __DataBind__control8(ByVal sender As Object, ByVal e As EventArgs)
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            Dim container As GridViewDataItemTemplateContainer = CType(CObj(literal.BindingContainer), GridViewDataItemTemplateContainer)
+            Dim container As GridViewDataItemTemplateContainer = CType(literal.BindingContainer, GridViewDataItemTemplateContainer)
             ' The same adder value is written twice: first as the script argument, then as the
             ' link text, each escaped for where it stands.
             literal.SetDataBoundString(0, HttpUtility.HtmlEncode(Convert.ToString(Me.Eval("添加者"), CultureInfo.CurrentCulture).Replace("\", "\\").Replace("'", "\'")))
@@ -193,7 +193,7 @@ Namespace Global.ASP
 
         Public Sub __DataBind__control20(ByVal sender As Object, ByVal e As EventArgs)
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            Dim container As GridViewDataItemTemplateContainer = CType(CObj(literal.BindingContainer), GridViewDataItemTemplateContainer)
+            Dim container As GridViewDataItemTemplateContainer = CType(literal.BindingContainer, GridViewDataItemTemplateContainer)
             literal.SetDataBoundString(0, Convert.ToString(Me.Eval("ID"), CultureInfo.CurrentCulture))
             ' The second argument is the text "True" or "False". The stored adder is trimmed, but
             ' the current user name is not, and the comparison is case-sensitive. A stored "li "
@@ -236,7 +236,7 @@ Namespace Global.ASP
 
         Public Sub __DataBind__control24(ByVal sender As Object, ByVal e As EventArgs)
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            Dim container As GridViewDataItemTemplateContainer = CType(CObj(literal.BindingContainer), GridViewDataItemTemplateContainer)
+            Dim container As GridViewDataItemTemplateContainer = CType(literal.BindingContainer, GridViewDataItemTemplateContainer)
             literal.SetDataBoundString(0, Convert.ToString(Me.Eval("ID"), CultureInfo.CurrentCulture))
             ' This works the same way as the question link. The only difference is that the first
             ' script argument is 'answer' instead of 'ask'.
@@ -392,8 +392,6 @@ Namespace Global.ASP
         End Sub
 
         Private Sub __BuildControl__control42(ByVal __ctrl As ASPxGridViewTextSettings)
-            ' This confirmation text is only shown because ConfirmDelete is switched on in the
-            ' behaviour settings.
             __ctrl.ConfirmDelete = "要确定删除此试题吗？"
             __ctrl.GroupContinuedOnNextPage = "下一页"
             __ctrl.GroupPanel = "拖动列至此以进行分组。"

@@ -32,7 +32,7 @@ Namespace Global.ASP
         Public Sub DataBindItemLiteral(ByVal sender As Object, ByVal e As EventArgs)
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim Container As RepeaterItem = CType(literal.BindingContainer, RepeaterItem)
-            literal.SetDataBoundString(0, Convert.ToString(Convert.ToString(DataBinder.Eval(Container.DataItem, "ID")), CultureInfo.CurrentCulture))
+            literal.SetDataBoundString(0, Convert.ToString(DataBinder.Eval(Container.DataItem, "ID"), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(1, Convert.ToString(Server.HtmlEncode(Convert.ToString(Eval("姓名"))), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(2, Convert.ToString(Server.HtmlEncode(Convert.ToString(Eval("性别"))), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(3, Convert.ToString(Server.HtmlEncode(Convert.ToString(Eval("职务"))), CultureInfo.CurrentCulture))

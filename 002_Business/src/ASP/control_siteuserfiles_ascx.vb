@@ -47,7 +47,6 @@ Namespace Global.ASP
 
         Public Sub DataBindItemLiteral(ByVal sender As Object, ByVal e As EventArgs)
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            Dim container As RepeaterItem = CType(literal.BindingContainer, RepeaterItem)
             ' Eval reads the current repeater item, and the ID becomes the id query value of the
             ' download link.
             literal.SetDataBoundString(0, Convert.ToString(Me.Eval("ID"), CultureInfo.CurrentCulture))

@@ -58,12 +58,7 @@ Namespace Global.ASP
             ctrl.ApplyStyleSheetSkin(Me)
             ctrl.ID = "SideBarButton"
             ctrl.BackColor = System.Drawing.Color.FromArgb(80, 124, 209)
-            ' Font is a sub-object of the control, so setting Names on it changes the button's own
-            ' font.
-            Dim fontInfo As FontInfo = ctrl.Font
-            Dim fontNames(0) As String
-            fontNames(0) = "Verdana"
-            fontInfo.Names = fontNames
+            ctrl.Font.Names = New String() {"Verdana"}
             ctrl.ForeColor = System.Drawing.Color.White
             Return ctrl
         End Function
@@ -549,8 +544,7 @@ Namespace Global.ASP
             ctrl.ApplyStyleSheetSkin(Me)
             ctrl.ID = "PanelContent4"
             Dim parser As IParserAccessor = ctrl
-            ' The text before the three check boxes comes from the resource. The last argument
-            ' differs from the other resource slices on the page.
+            ' The text before the three check boxes comes from the resource.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(18743, 896, False))
             Dim paperBox As ASPxCheckBox = __BuildControlASPxCheckBox_ShiJuan()
             parser.AddParsedSubObject(paperBox)

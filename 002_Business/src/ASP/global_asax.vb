@@ -43,8 +43,7 @@ Public Class global_asax
             Else
                 Dim strUser As String = Membership.GetUser().UserName  '获取登录用户名
                 If Roles.IsUserInRole(strUser, "admin") Then '管理员随机，不要缓存了
-                    Dim random As Random = New Random()
-                    Return random.Next().ToString()
+                    Return New Random().Next().ToString()
                 Else
                     Return strUser
                 End If

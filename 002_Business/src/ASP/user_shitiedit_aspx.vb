@@ -34,8 +34,6 @@ Public Class user_shitiedit_aspx
         ' so a later instance never sees one without the other.
         If Not __initialized Then
             __stringResource = Me.ReadStringResource()
-            ' VB array bounds are inclusive: (5) gives six slots, 0 through 5. Adding a dependency
-            ' means raising the bound, or the extra assignment throws IndexOutOfRangeException.
             Dim dependencies(5) As String
             dependencies(0) = "~/user/ShiTiEdit.aspx"
             dependencies(1) = "~/Control/UserStatus.ascx"
@@ -133,9 +131,7 @@ Public Class user_shitiedit_aspx
     End Sub
 
     Private Sub __BuildControl__control8(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
-        ' The enum is set through its underlying integer. Changing the number moves where the
-        ' error text appears relative to the editor.
-        __ctrl.ErrorTextPosition = CType(2, DevExpress.Web.ASPxEditors.ErrorTextPosition)
+        __ctrl.ErrorTextPosition = DevExpress.Web.ASPxEditors.ErrorTextPosition.Top
         __BuildControl__control9(__ctrl.RequiredField)
     End Sub
 
@@ -153,7 +149,7 @@ Public Class user_shitiedit_aspx
         ' this is a partial postback: only the scope table is redrawn and UpdateProgress1 shows
         ' meanwhile.
         ctrl.AutoPostBack = True
-        ctrl.DropDownStyle = CType(0, DevExpress.Web.ASPxEditors.DropDownStyle)
+        ctrl.DropDownStyle = DevExpress.Web.ASPxEditors.DropDownStyle.DropDown
         __BuildControl__control8(ctrl.ValidationSettings)
         ' Handled by ASPxComboBox_fanwei1_TextChanged. Removing this line or AutoPostBack leaves
         ' the second list stale.
@@ -189,7 +185,7 @@ Public Class user_shitiedit_aspx
     End Sub
 
     Private Sub __BuildControl__control10(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
-        __ctrl.ErrorTextPosition = CType(2, DevExpress.Web.ASPxEditors.ErrorTextPosition)
+        __ctrl.ErrorTextPosition = DevExpress.Web.ASPxEditors.ErrorTextPosition.Top
         __BuildControl__control11(__ctrl.RequiredField)
     End Sub
 
@@ -204,7 +200,7 @@ Public Class user_shitiedit_aspx
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "ASPxComboBox_fanwei2"
         ctrl.AutoPostBack = True
-        ctrl.DropDownStyle = CType(0, DevExpress.Web.ASPxEditors.DropDownStyle)
+        ctrl.DropDownStyle = DevExpress.Web.ASPxEditors.DropDownStyle.DropDown
         __BuildControl__control10(ctrl.ValidationSettings)
         AddHandler ctrl.TextChanged, AddressOf ASPxComboBox_fanwei2_TextChanged
         Return ctrl
@@ -238,7 +234,7 @@ Public Class user_shitiedit_aspx
     End Sub
 
     Private Sub __BuildControl__control12(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
-        __ctrl.ErrorTextPosition = CType(2, DevExpress.Web.ASPxEditors.ErrorTextPosition)
+        __ctrl.ErrorTextPosition = DevExpress.Web.ASPxEditors.ErrorTextPosition.Top
         __BuildControl__control13(__ctrl.RequiredField)
     End Sub
 
@@ -253,7 +249,7 @@ Public Class user_shitiedit_aspx
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "ASPxComboBox_fanwei3"
         ctrl.AutoPostBack = True
-        ctrl.DropDownStyle = CType(0, DevExpress.Web.ASPxEditors.DropDownStyle)
+        ctrl.DropDownStyle = DevExpress.Web.ASPxEditors.DropDownStyle.DropDown
         __BuildControl__control12(ctrl.ValidationSettings)
         AddHandler ctrl.TextChanged, AddressOf ASPxComboBox_fanwei3_TextChanged
         Return ctrl
@@ -287,7 +283,7 @@ Public Class user_shitiedit_aspx
     End Sub
 
     Private Sub __BuildControl__control14(ByVal __ctrl As DevExpress.Web.ASPxEditors.ValidationSettings)
-        __ctrl.ErrorTextPosition = CType(2, DevExpress.Web.ASPxEditors.ErrorTextPosition)
+        __ctrl.ErrorTextPosition = DevExpress.Web.ASPxEditors.ErrorTextPosition.Top
         __BuildControl__control15(__ctrl.RequiredField)
     End Sub
 
@@ -301,7 +297,7 @@ Public Class user_shitiedit_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "ASPxComboBox_fanwei4"
-        ctrl.DropDownStyle = CType(0, DevExpress.Web.ASPxEditors.DropDownStyle)
+        ctrl.DropDownStyle = DevExpress.Web.ASPxEditors.DropDownStyle.DropDown
         __BuildControl__control14(ctrl.ValidationSettings)
         Return ctrl
     End Function
@@ -727,9 +723,7 @@ Public Class user_shitiedit_aspx
         ctrl.ActiveTabIndex = 0
         ctrl.Height = New Unit(522.0, UnitType.Pixel)
         ctrl.Width = New Unit(100.0, UnitType.Percentage)
-        ' The enum is set through its underlying integer. Changing the number moves the tab strip
-        ' to a different side.
-        ctrl.TabPosition = CType(3, DevExpress.Web.ASPxTabControl.TabPosition)
+        ctrl.TabPosition = DevExpress.Web.ASPxTabControl.TabPosition.Right
         __BuildControl__control2(ctrl.TabPages)
         Return ctrl
     End Function
